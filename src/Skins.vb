@@ -41,6 +41,8 @@ Public Class Skins
                    ByVal tExitImage As String, ByVal tExitOverImage As String, ByVal tExitImageOffset As Point, _
                    ByVal tTabsOffset As Point, ByVal tAuthorName As String)
 
+        ' Image.FromFile takes only the platform's own separator.
+        tSkinDirectory = tSkinDirectory.Replace("\", System.IO.Path.DirectorySeparatorChar)
         Name = tName
         BaseImage = tSkinDirectory & tBaseImage
         BaseImageSize = tBaseImageSize

@@ -8,7 +8,6 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
 
-    Private Const WM_CLOSE As Integer = 16
 
 
     Private Sub CheckProductID(ByRef sKeyName As String, ByRef sValueName As String, ByVal ForceNewPID As Boolean)
@@ -136,6 +135,18 @@ Partial Public Class frmMain
         Grammar.DictationLoad("", SpeechLoadOption.SLOStatic)
         Grammar.DictationSetState(SpeechRuleState.SGDSInactive)
     End Sub
+    Private Sub LoadDefaultCnCGrammar()
+        ' The command file fills the command tables and replaces the grammar's rules. The rules
+        ' stay inactive while dictation is on. fGrammarLoaded stays False when the file fails to load.
+        fGrammarLoaded = False
+        ReadTheXMLFile(CommandFileName)
+        Try
+            Grammar.CmdLoadFromFile(CommandFileName, SpeechLoadOption.SLODynamic)
+            If ApplicationState Then Grammar.CmdSetRuleIdState(0, SpeechRuleState.SGDSActive)
+            fGrammarLoaded = True
+        Catch ex As Exception
+        End Try
+    End Sub
     Private Sub SetEventInterest(ByRef EventInterest As SpeechRecoEvents, ByRef EventCheckBox As Boolean)
         If EventCheckBox Then
             ' Or adds just this flag, and And Not clears just this flag, leaving the other event
@@ -145,11 +156,11 @@ Partial Public Class frmMain
             RC.EventInterests = RC.EventInterests And Not EventInterest
         End If
     End Sub
-    Private Sub RC_AudioLevel(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal AudioLevel As Integer)
+    Private Sub RC_AudioLevel(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal AudioLevel As Integer) Handles RC.AudioLevel
         ' AudioLevel must lie within the bar's Minimum and Maximum, or setting Value throws.
         GuageAudioLevel.Value = AudioLevel
     End Sub
-    Private Sub RC_FalseRecognition(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal Result As ISpeechRecoResult)
+    Private Sub RC_FalseRecognition(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal Result As ISpeechRecoResult) Handles RC.FalseRecognition
         Beep()
     End Sub
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect

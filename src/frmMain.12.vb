@@ -10,7 +10,7 @@ Imports KeyActionSendKeyNamespace
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private Sub RC_Recognition(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal RecognitionType As SpeechLib.SpeechRecognitionType, ByVal Result As SpeechLib.ISpeechRecoResult)
+    Private Sub RC_Recognition(ByVal StreamNumber As Integer, ByVal StreamPosition As Object, ByVal RecognitionType As SpeechLib.SpeechRecognitionType, ByVal Result As SpeechLib.ISpeechRecoResult) Handles RC.Recognition
 
         Dim CommandName, CommandScope, CommandPhrase, CurrentCommand, ApplicationName, FullKey As String
         Dim CommandType, CommandRuleName As String
@@ -213,7 +213,7 @@ Partial Public Class frmMain
                     Exit Sub
                 End If
                 ' CommandNames is indexed by the recognised grammar rule id.
-                CommandName = CommandNames.Item(Result.PhraseInfo.Rule.Id)
+                CommandName = CommandNames(Result.PhraseInfo.Rule.Id)
             End If
         End If
 HEREERE:

@@ -9,8 +9,6 @@ Imports Microsoft.VisualBasic
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Public Shared Property DefInstance As frmMain
-
     Private Sub cmdGetFileName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdGetFileName.Click
 
         ' Establish an error handler.
@@ -139,11 +137,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Const WM_NCLBUTTONDOWN As Int32 = &HA1
-
-    Private Declare Ansi Function SendMessage Lib "user32" Alias "SendMessageA" ( _
-       ByVal hWnd As IntPtr, ByVal wMsg As Int32, _
-       ByVal wParam As Int32, ByVal lParam As Int32) As Int32
+    Private Declare Function ReleaseCapture Lib "user32" () As Boolean
 
     Private Sub frmMain_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
 

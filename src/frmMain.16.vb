@@ -15,8 +15,6 @@ Partial Public Class frmMain
 
 #End Region
 
-    Private Property Voice As SpVoice
-
     ''' <summary>
     ''' Returns True only when the skin in SkinDirectory's Files.xml was applied. With LoadFromFile
     ''' False, or after any error, control reaches ExitAddr, which restores the plain bordered
@@ -403,7 +401,7 @@ ExitAddr:
             pictSkin.Visible = True
             ' The preview always comes from Big.bmp in the skin's folder, not from the images
             ' named in Files.xml.
-            pictSkin.Image = Image.FromFile(SkinsDirectory + lstSkins.Items(lstSkins.SelectedIndex) + "\Big.bmp")
+            pictSkin.Image = Image.FromFile((SkinsDirectory + lstSkins.Items(lstSkins.SelectedIndex) + "\Big.bmp").Replace("\", System.IO.Path.DirectorySeparatorChar))
             lblDesigner.Text = ""
         End If
 

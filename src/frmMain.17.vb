@@ -4,18 +4,14 @@ Imports System.Diagnostics
 Imports System.Security.Principal
 Imports System.Runtime.InteropServices
 
-Imports KeyAction
+Imports KeyActionSendKeyNamespace
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private Const WM_SETTEXT As Integer = 12
 
 
 #Region "Enumerating Dialogs"
-    Private Declare Function GetClassName Lib "user32" Alias "GetClassNameA" (ByVal hwnd As IntPtr, ByVal lpClassName As String, ByVal nMaxCount As Integer) As Integer
-    Private Declare Function IsWindowVisible Lib "user32" Alias "IsWindowVisible" (ByVal hwnd As IntPtr) As Boolean
-    Public Declare Function GetClassName Lib "user32" Alias "GetClassNameA" (ByVal hWnd As IntPtr, ByVal lpClassName() As Byte, ByVal nMaxCount As Integer) As Integer
 
     Private Sub DoWindowHandles(ByVal NumChildrenEnumerated As Integer, ByVal ShowAll As Boolean, ByVal ToExecute As Boolean, ByVal DialogItem As String)
         On Error GoTo DoWindowHandleERROR

@@ -20,11 +20,6 @@ Partial Public Class frmMain
 
     'Declare variables for Assembly Constant Display
 
-    Public ReadOnly Property RC() As SpSharedRecoContext
-        Get
-            Return s_SORC
-        End Get
-    End Property
 
 #End Region
 

@@ -4,7 +4,7 @@ Imports SpeechLib
 Imports Microsoft.Win32
 Imports VB = Microsoft.VisualBasic
 Imports System.Drawing.Graphics
-Imports KeyAction
+Imports KeyActionSendKeyNamespace
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form

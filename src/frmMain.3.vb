@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Imports KeyAction
+Imports KeyActionSendKeyNamespace
 Imports System.Runtime.InteropServices
 
 Partial Public Class frmMain
@@ -50,7 +50,7 @@ Partial Public Class frmMain
 
     Dim StandBySayLoop As Integer = 0
 
-    Dim ainfo As New AssemblyInfo
+    Friend ainfo As New AssemblyInfo
 
     Dim ThisIsInitialized As Boolean = False
     Dim ThisScope As New vScope

@@ -4,8 +4,6 @@ Option Explicit On
 Partial Public Class frmMain
 	Inherits System.Windows.Forms.Form
 
-    Private Const WM_CLOSE As Integer = 16
-    Private Const WM_SHOWWINDOW As Integer = 24
 
 #Region "Windows Form Designer generated code "
     Public Shared Property DefInstance() As frmMain

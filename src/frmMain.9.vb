@@ -1,7 +1,7 @@
 Option Explicit On
 
 Imports System.Runtime.InteropServices
-Imports KeyAction
+Imports KeyActionSendKeyNamespace
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 

@@ -116,7 +116,6 @@ Inherits System.Windows.Forms.Form
 		Private ApplicationVendor As String
 		Private ApplicationSupportEmail As String
 		Private ApplicationShortName As String
-		Private TutorialTargetWordSpoken As Boolean
 		Private ImportProgramsURL As String
 		Private ImportGamesURL As String
 		Private HelpImportURL As String
