@@ -1,0 +1,52 @@
+Imports System.Reflection
+Imports Microsoft.Win32
+Imports Calsarex
+
+''' <summary>
+''' Starts the program the way its Main does, from its own output folder, after removing what an
+''' earlier test left in Documents and the registry. test.sh gives each run fresh HOME and
+''' MONO_REGISTRY_PATH folders; the win32 stand-in logs to WIN32_STUB_LOG.
+''' </summary>
+Public Module TestProgram
+
+    Public ReadOnly Folder As String = Path.GetDirectoryName(GetType(TestProgram).Assembly.Location)
+    Public ReadOnly Documents As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+    Public ReadOnly CommandFile As String = Path.Combine(Documents, "Calsarex Commands.xml")
+    Public ReadOnly Win32Log As String = Path.Combine(Path.GetTempPath(), "calsarex-tests-win32.log")
+    Public Said As StringWriter
+
+    Public Function StartProgram() As frmMain
+        StopProgram()
+        Environment.CurrentDirectory = Folder
+        Environment.SetEnvironmentVariable("WIN32_STUB_LOG", Win32Log)
+        File.WriteAllText(Win32Log, "")
+        File.Delete(CommandFile)
+        Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\dalroRio", False)
+        Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\dalroRio", False)
+        Said = New StringWriter()
+        Console.SetOut(Said)
+        Return frmMain.DefInstance
+    End Function
+
+    Public Sub StopProgram()
+        Dim Field As FieldInfo = GetType(frmMain).GetField("m_vb6FormDefInstance", BindingFlags.NonPublic Or BindingFlags.Static)
+        Dim Running As frmMain = Field.GetValue(Nothing)
+        If Running IsNot Nothing Then Running.Dispose()
+        frmMain.DefInstance = Nothing
+    End Sub
+
+    ''' <summary>Runs the message loop for a while, so that Timer1 ticks.</summary>
+    Public Sub Pump(ByVal Milliseconds As Integer)
+        Dim Until As Date = Now.AddMilliseconds(Milliseconds)
+        While Now < Until
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        End While
+    End Sub
+
+    ''' <summary>Lines the win32 stand-in logged since the program started.</summary>
+    Public Function Win32Lines() As String()
+        Return File.ReadAllLines(Win32Log)
+    End Function
+
+End Module
