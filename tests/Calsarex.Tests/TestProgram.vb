@@ -12,14 +12,17 @@ Public Module TestProgram
     Public ReadOnly Folder As String = Path.GetDirectoryName(GetType(TestProgram).Assembly.Location)
     Public ReadOnly Documents As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
     Public ReadOnly CommandFile As String = Path.Combine(Documents, "Calsarex Commands.xml")
-    Public ReadOnly Win32Log As String = Path.Combine(Path.GetTempPath(), "calsarex-tests-win32.log")
+    Public ReadOnly Win32Log As String = Path.Combine(Documents, "win32.log")
+    Public ReadOnly Desktop As String = Path.Combine(Documents, "desktop.txt")
     Public Said As StringWriter
 
     Public Function StartProgram() As frmMain
         StopProgram()
         Environment.CurrentDirectory = Folder
         Environment.SetEnvironmentVariable("WIN32_STUB_LOG", Win32Log)
+        Environment.SetEnvironmentVariable("WIN32_STUB_DESKTOP", Desktop)
         File.WriteAllText(Win32Log, "")
+        SetDesktop("foreground ")
         File.Delete(CommandFile)
         Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\dalroRio", False)
         Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\dalroRio", False)
@@ -42,6 +45,11 @@ Public Module TestProgram
             Application.DoEvents()
             Threading.Thread.Sleep(5)
         End While
+    End Sub
+
+    ''' <summary>Lays out the stand-in desktop: "foreground title" and "child Class visible text" lines.</summary>
+    Public Sub SetDesktop(ByVal ParamArray Lines() As String)
+        File.WriteAllLines(Desktop, Lines)
     End Sub
 
     ''' <summary>Lines the win32 stand-in logged since the program started.</summary>
