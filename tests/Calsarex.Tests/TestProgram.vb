@@ -28,7 +28,10 @@ Public Module TestProgram
         Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\dalroRio", False)
         Said = New StringWriter()
         Console.SetOut(Said)
-        Return frmMain.DefInstance
+        Dim Main As frmMain = frmMain.DefInstance
+        Main.Show()
+        Pump(50)
+        Return Main
     End Function
 
     Public Sub StopProgram()
@@ -46,6 +49,43 @@ Public Module TestProgram
             Threading.Thread.Sleep(5)
         End While
     End Sub
+
+    ''' <summary>
+    ''' Hears a phrase once the program listens again: it drops a phrase heard while its purge
+    ''' window (the same timer tick, or its own spoken answer) is still open.
+    ''' </summary>
+    Public Sub Hear(ByVal Phrase As String)
+        Dim Main As frmMain = frmMain.DefInstance
+        While Member(Main, "PurgeRecognitionUntilTimer") > Member(Main, "FlashLogoTimer")
+            Pump(10)
+        End While
+        Main.RC.Hear(Phrase)
+    End Sub
+
+    ''' <summary>Adds a command through the Edit tab, the way a user does once the program is activated.</summary>
+    Public Sub AddCommand(ByVal Phrase As String, ByVal Type As String, ByVal Action As String, Optional ByVal Scope As String = "", Optional ByVal Status As String = "A", Optional ByVal SayThis As String = "")
+        Dim Main As frmMain = frmMain.DefInstance
+        Main.Unlock()
+        Main.TabControl1.SelectedTab = Main.TabEditPage
+        Main.cmdNew.PerformClick()
+        Main.txtPhrase.Text = Phrase
+        ' The phrase is typed: its last key's KeyUp enables Add.
+        GetType(frmMain).GetMethod("txtPhrase_KeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, {Main.txtPhrase, New KeyEventArgs(Keys.A)})
+        CType(Main.Controls.Find("optCType" & Type, True)(0), RadioButton).Checked = True
+        If Scope <> "" Then
+            Main.optScopeSpecific.Checked = True
+            Main.txtActiveApp.Text = Scope
+        End If
+        Main.EventTextField.Text = Action
+        CType(Main.Controls.Find("optStatus" & Status, True)(0), RadioButton).Checked = True
+        Main.txtSayThis.Text = SayThis
+        Main.cmdAdd.PerformClick()
+    End Sub
+
+    ''' <summary>A private field of the running program.</summary>
+    Public Function Member(ByVal Main As frmMain, ByVal Name As String) As Object
+        Return GetType(frmMain).GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Main)
+    End Function
 
     ''' <summary>Lays out the stand-in desktop: "foreground title" and "child Class visible text" lines.</summary>
     Public Sub SetDesktop(ByVal ParamArray Lines() As String)

@@ -1,0 +1,147 @@
+Imports Calsarex
+
+''' <summary>Jobs 2-6 and 9-11: each kind of voice command runs its action through RC_Recognition.</summary>
+<TestFixture>
+Public Class VoiceCommandTests
+
+    Private Main As frmMain
+
+    <SetUp>
+    Public Sub Start()
+        Main = StartProgram()
+        Main.optMicrophoneOn.Checked = True
+    End Sub
+
+    <TearDown>
+    Public Sub Close()
+        StopProgram()
+    End Sub
+
+    ''' <summary>The user leaves the attention word's box in Options, which makes its command.</summary>
+    Private Sub LeaveAttentionWord()
+        Main.TabControl1.SelectedTab = Main.TabOptionsPage
+        Main.txtAttentionCommand.Focus()
+        Main.numAttentionSpan.Focus()
+    End Sub
+
+    <Test>
+    Public Sub StandbyIgnoresCommandsUntilTheAttentionWordResumes()
+        AddCommand("take a break", "K", "{standby}")
+        LeaveAttentionWord()
+        SetDesktop("foreground iTunes")
+        Hear("take a break")
+        Assert.IsFalse(Main.optMicrophoneOn.Checked Or Main.optMicrophoneOff.Checked)
+        Hear("next song")
+        Assert.IsEmpty(Win32Lines().Where(Function(Line) Line.StartsWith("key")))
+        Hear("computer")
+        Assert.IsTrue(Main.optMicrophoneOn.Checked)
+        Hear("next song")
+        CollectionAssert.Contains(Win32Lines(), "key 39 down")
+    End Sub
+
+    <Test>
+    Public Sub KeyCommandSendsItsKeysWithTheModifierAround()
+        SetDesktop("foreground iTunes")
+        Pump(50)
+        Hear("next song")
+        CollectionAssert.AreEqual({"key 17 down", "key 39 down", "key 39 up", "key 17 up"}, Win32Lines().Where(Function(Line) Line.StartsWith("key")).ToArray())
+        Assert.AreEqual("iTunes", Main.txtActiveApp.Text)
+    End Sub
+
+    <Test>
+    Public Sub WindowCommandsSendMessagesToTheForegroundWindow()
+        SetDesktop("foreground Untitled - Notepad")
+        AddCommand("make it big", "K", "{maximize}")
+        AddCommand("make it small", "K", "{minimize}")
+        AddCommand("page down", "K", "{scroll page down}")
+        Hear("make it big")
+        Hear("make it small")
+        Hear("page down")
+        Dim Sent = Win32Lines().Where(Function(Line) Line.StartsWith("send ""Untitled - Notepad""")).ToArray()
+        CollectionAssert.AreEqual({"send ""Untitled - Notepad"" 274 61488 0", "send ""Untitled - Notepad"" 274 61472 0", "send ""Untitled - Notepad"" 277 3 0"}, Sent)
+    End Sub
+
+    <Test>
+    Public Sub ProgramCommandStartsTheProgramWithItsArguments()
+        Dim Made As String = Path.Combine(Documents, "made by voice")
+        AddCommand("make a file", "S", "touch,""" & Made & """")
+        Hear("make a file")
+        Pump(500)
+        Assert.IsTrue(File.Exists(Made))
+    End Sub
+
+    <Test>
+    Public Sub SystemCommandsShowAndHideTheCommands()
+        Hear("show commands")
+        Assert.AreSame(Main.TabEditPage, Main.TabControl1.SelectedTab)
+        Dim FullHeight As Integer = Main.Height
+        Hear("hide commands")
+        Assert.Less(Main.Height, FullHeight)
+    End Sub
+
+    <Test>
+    Public Sub ApplicationCommandRunsOnlyWhenItsApplicationIsActive()
+        SetDesktop("foreground Untitled - Notepad")
+        Pump(50)
+        Main.chkInvalidScope.Checked = True
+        Hear("next song")
+        Assert.AreEqual("Notepad", Main.txtActiveApp.Text)
+        Assert.AreEqual("Not a valid scope for next song", Main.txtHeard.Text)
+        StringAssert.Contains("say: next song is not a global command nor has it been assigned for use with the active application called Notepad", Said.ToString())
+        SetDesktop("foreground iTunes")
+        Pump(50)
+        Hear("next song")
+        CollectionAssert.Contains(Win32Lines(), "key 39 down")
+        ' The active application is in the "no commands in" list (Registry).
+        SetDesktop("foreground Registry Editor")
+        Pump(50)
+        Hear("show commands")
+        Assert.AreNotSame(Main.TabEditPage, Main.TabControl1.SelectedTab)
+    End Sub
+
+    <Test>
+    Public Sub ConfirmedCommandRunsOnlyAfterYesAndInactiveOneIsReported()
+        AddCommand("save it", "K", "{CtrlDown}s{CtrlUp}", Status:="C")
+        AddCommand("affirmative", "K", "Yes")
+        AddCommand("negative", "K", "No")
+        AddCommand("quiet", "K", "q", Status:="I")
+        Hear("save it")
+        StringAssert.Contains("say: Should I save it?", Said.ToString())
+        Hear("negative")
+        Hear("save it")
+        Hear("affirmative")
+        CollectionAssert.AreEqual({"key 17 down", "key 83 down", "key 83 up", "key 17 up"}, Win32Lines().Where(Function(Line) Line.StartsWith("key")).ToArray())
+        Hear("quiet")
+        Assert.AreEqual("[quiet] is inactivated", Main.txtHeard.Text)
+    End Sub
+
+    <Test>
+    Public Sub AttentionWordOpensASpanForCommands()
+        SetDesktop("foreground iTunes")
+        Main.optVoiceToTalk.Checked = True
+        LeaveAttentionWord()
+        Hear("next song")
+        Assert.AreEqual("You must say: 'Computer'", Main.txtHeard.Text)
+        Hear("computer")
+        StringAssert.Contains("say: Yes", Said.ToString())
+        Hear("next song")
+        CollectionAssert.Contains(Win32Lines(), "key 39 down")
+    End Sub
+
+    <Test>
+    Public Sub ScopeLookupTakesTheActiveApplicationThenGlobalThenAScopeInItsName()
+        AddCommand("play it", "K", "a", Scope:="iTunes")
+        AddCommand("play it", "K", "b")
+        SetDesktop("foreground iTunes")
+        Pump(50)
+        Hear("play it")
+        SetDesktop("foreground Untitled - Notepad")
+        Pump(50)
+        Hear("play it")
+        SetDesktop("foreground My iTunes Library")
+        Pump(50)
+        Hear("next song")
+        CollectionAssert.AreEqual({"key 65 down", "key 65 up", "key 66 down", "key 66 up", "key 17 down", "key 39 down", "key 39 up", "key 17 up"}, Win32Lines().Where(Function(Line) Line.StartsWith("key")).ToArray())
+    End Sub
+
+End Class
