@@ -78,7 +78,7 @@ Partial Public Class frmMain
         RuleInEditBox = Me.RuleInEditBox
         ' Type falls back to the type already stored when none of K, D or S is checked, and
         ' optCTypeS maps to "C". Status is "I" or "C" from the options, else "A".
-        actualyUpdateThisRule = New CommandClass(thisID, txtHeard.Text, IIf(optCTypeK.Checked, "K", IIf(optCTypeD.Checked, "D", IIf(optCTypeS.Checked, "C", thisComType))), txtPhrase.Text, chkDirectX.Checked, txtNoun.Text, EventTextField.Text, IIf(chkMisc.CheckState = CheckState.Checked, True, False), 2, IIf(optStatusI.Checked, "I", IIf(optStatusC.Checked, "C", "A")), ValidatedScope,
+        actualyUpdateThisRule = New CommandClass(thisID, txtPhrase.Text, IIf(optCTypeK.Checked, "K", IIf(optCTypeD.Checked, "D", IIf(optCTypeS.Checked, "C", thisComType))), txtPhrase.Text, chkDirectX.Checked, txtNoun.Text, EventTextField.Text, IIf(chkMisc.CheckState = CheckState.Checked, True, False), 2, IIf(optStatusI.Checked, "I", IIf(optStatusC.Checked, "C", "A")), ValidatedScope,
                                                     txtSayThis.Text, False)
 
 
@@ -106,6 +106,8 @@ Partial Public Class frmMain
         ' The dictionary is written out only after the update or add, so the file reflects the
         ' change just made.
         WriteCommandsToFile()
+        LoadDefaultCnCGrammar()
+        PopulatePhraseTree()
 
         Voice.Speak("Command has been updated.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
     End Sub

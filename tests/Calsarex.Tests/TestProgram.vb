@@ -16,16 +16,22 @@ Public Module TestProgram
     Public ReadOnly Desktop As String = Path.Combine(Documents, "desktop.txt")
     Public Said As StringWriter
 
-    Public Function StartProgram() As frmMain
+    Public MessageBoxes As New List(Of String)
+    Private Answerer As Timer
+
+    ''' <summary>Starts the program; Fresh = False keeps the registry and Documents of the last run.</summary>
+    Public Function StartProgram(Optional ByVal Fresh As Boolean = True) As frmMain
         StopProgram()
         Environment.CurrentDirectory = Folder
         Environment.SetEnvironmentVariable("WIN32_STUB_LOG", Win32Log)
         Environment.SetEnvironmentVariable("WIN32_STUB_DESKTOP", Desktop)
         File.WriteAllText(Win32Log, "")
         SetDesktop("foreground ")
-        File.Delete(CommandFile)
-        Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\dalroRio", False)
-        Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\dalroRio", False)
+        If Fresh Then
+            File.Delete(CommandFile)
+            Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\dalroRio", False)
+            Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\dalroRio", False)
+        End If
         Said = New StringWriter()
         Console.SetOut(Said)
         Dim Main As frmMain = frmMain.DefInstance
@@ -34,7 +40,23 @@ Public Module TestProgram
         Return Main
     End Function
 
+    ''' <summary>From now on each message box the program shows is answered with Answer; its text is kept in MessageBoxes.</summary>
+    Public Sub AnswerMessageBoxes(ByVal Answer As DialogResult)
+        MessageBoxes.Clear()
+        Answerer = New Timer With {.Interval = 20}
+        AddHandler Answerer.Tick, Sub()
+                                      For Each Box As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                          If Box.GetType().Name = "MessageBoxForm" AndAlso Box.Visible AndAlso Box.DialogResult = DialogResult.None Then
+                                              MessageBoxes.Add(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box))
+                                              Box.DialogResult = Answer
+                                          End If
+                                      Next
+                                  End Sub
+        Answerer.Start()
+    End Sub
+
     Public Sub StopProgram()
+        If Answerer IsNot Nothing Then Answerer.Dispose()
         Dim Field As FieldInfo = GetType(frmMain).GetField("m_vb6FormDefInstance", BindingFlags.NonPublic Or BindingFlags.Static)
         Dim Running As frmMain = Field.GetValue(Nothing)
         If Running IsNot Nothing Then Running.Dispose()
