@@ -54,11 +54,32 @@ Public Class VoiceCommandTests
         AddCommand("make it big", "K", "{maximize}")
         AddCommand("make it small", "K", "{minimize}")
         AddCommand("page down", "K", "{scroll page down}")
+        AddCommand("scroll it", "K", "{scroll down}")
         Hear("make it big")
         Hear("make it small")
         Hear("page down")
-        Dim Sent = Win32Lines().Where(Function(Line) Line.StartsWith("send ""Untitled - Notepad""")).ToArray()
-        CollectionAssert.AreEqual({"send ""Untitled - Notepad"" 274 61488 0", "send ""Untitled - Notepad"" 274 61472 0", "send ""Untitled - Notepad"" 277 3 0"}, Sent)
+        Cursor.Position = New Point(300, 300)
+        Hear("scroll it")
+        Pump(100)
+        Cursor.Position = New Point(310, 310)
+        Dim Sent = Win32Lines().Where(Function(Line) Line.StartsWith("send ""Untitled - Notepad""")).Distinct().ToArray()
+        CollectionAssert.AreEqual({"send ""Untitled - Notepad"" 274 61488 0", "send ""Untitled - Notepad"" 274 61472 0", "send ""Untitled - Notepad"" 277 3 0", "send ""Untitled - Notepad"" 277 1 0"}, Sent)
+    End Sub
+
+    <Test>
+    Public Sub KeyActionsOpenTheRecognizersDialogsAndTheEditor()
+        AddCommand("train me", "K", "{train voice}")
+        AddCommand("new word", "K", "{add word}")
+        AddCommand("remember this click", "K", "{add mouse click}")
+        Hear("train me")
+        Hear("new word")
+        StringAssert.Contains("display: UserTraining" & vbLf & "display: AddRemoveWord", Said.ToString().Replace(vbCr, ""))
+        SetDesktop("foreground Untitled - Notepad")
+        Cursor.Position = New Point(150, 130)
+        Pump(50)
+        Hear("remember this click")
+        Assert.AreSame(Main.TabEditPage, Main.TabControl1.SelectedTab)
+        Assert.AreEqual("{MouseLeftClick,30,50}", Main.EventTextField.Text)
     End Sub
 
     <Test>
