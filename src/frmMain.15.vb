@@ -109,8 +109,8 @@ Partial Public Class frmMain
     Public Sub NotifyAcceptedKey(ByVal M As Integer)
 
         Voice.Speak("Key has been accepted.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
-        ' This closes whichever form is active at the moment, not a particular form.
-        System.Windows.Forms.Form.ActiveForm.Close()
+        ' This closes the newest open form, the key form that the option opened.
+        System.Windows.Forms.Application.OpenForms(System.Windows.Forms.Application.OpenForms.Count - 1).Close()
         If M = 1 Then
             Voice.Speak("Press that key to turn the microphone on, and, off.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
         Else

@@ -5,7 +5,8 @@ Imports Calsarex
 ''' <summary>
 ''' Starts the program the way its Main does, from its own output folder, after removing what an
 ''' earlier test left in Documents and the registry. test.sh gives each run fresh HOME and
-''' MONO_REGISTRY_PATH folders; the win32 stand-in logs to WIN32_STUB_LOG.
+''' MONO_REGISTRY_PATH folders; the win32 stand-in logs to WIN32_STUB_LOG and reads the keys
+''' pressed from WIN32_STUB_KEYS.
 ''' </summary>
 Public Module TestProgram
 
@@ -14,6 +15,7 @@ Public Module TestProgram
     Public ReadOnly CommandFile As String = Path.Combine(Documents, "Calsarex Commands.xml")
     Public ReadOnly Win32Log As String = Path.Combine(Documents, "win32.log")
     Public ReadOnly Desktop As String = Path.Combine(Documents, "desktop.txt")
+    Public ReadOnly Keys As String = Path.Combine(Documents, "keys.txt")
     Public Said As StringWriter
 
     Public Function StartProgram() As frmMain
@@ -21,7 +23,9 @@ Public Module TestProgram
         Environment.CurrentDirectory = Folder
         Environment.SetEnvironmentVariable("WIN32_STUB_LOG", Win32Log)
         Environment.SetEnvironmentVariable("WIN32_STUB_DESKTOP", Desktop)
+        Environment.SetEnvironmentVariable("WIN32_STUB_KEYS", Keys)
         File.WriteAllText(Win32Log, "")
+        File.WriteAllText(Keys, "")
         SetDesktop("foreground ")
         File.Delete(CommandFile)
         Registry.CurrentUser.DeleteSubKeyTree("SOFTWARE\dalroRio", False)
@@ -35,6 +39,7 @@ Public Module TestProgram
         Dim Field As FieldInfo = GetType(frmMain).GetField("m_vb6FormDefInstance", BindingFlags.NonPublic Or BindingFlags.Static)
         Dim Running As frmMain = Field.GetValue(Nothing)
         If Running IsNot Nothing Then Running.Dispose()
+        kbdHook.UnhookKeyboard()
         frmMain.DefInstance = Nothing
     End Sub
 
@@ -50,6 +55,12 @@ Public Module TestProgram
     ''' <summary>Lays out the stand-in desktop: "foreground title" and "child Class visible text" lines.</summary>
     Public Sub SetDesktop(ByVal ParamArray Lines() As String)
         File.WriteAllLines(Desktop, Lines)
+    End Sub
+
+    ''' <summary>Presses keys through the stand-in ("down 145", "up 145"), then lets the timer deliver them.</summary>
+    Public Sub PressKeys(ByVal ParamArray Lines() As String)
+        File.AppendAllLines(Keys, Lines)
+        Pump(100)
     End Sub
 
     ''' <summary>Lines the win32 stand-in logged since the program started.</summary>
