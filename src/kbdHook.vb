@@ -81,10 +81,10 @@ Module kbdHook
             ' A held key auto-repeats key down, so holding the toggle key toggles again on each
             ' repeat.
             If Hookstruct.vkCode = ValueForToggle And wParam = WM_KEYDOWN Then
-                ' Shift adds 1 and Ctrl adds 2, so Ctrl+Shift gives 3. The modifiers must equal
-                ' the recorded set exactly, so Ctrl+F9 does not fire a hotkey recorded as plain
-                ' F9. The &H8000 bit means the key is down right now.
-                Dim MyFlag As Integer = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf(GetAsyncKeyState(VK_ALT) = 1, 4, 0)
+                ' Shift adds 1, Ctrl adds 2 and Alt adds 4, so Ctrl+Shift gives 3. The modifiers
+                ' must equal the recorded set exactly, so Ctrl+F9 does not fire a hotkey recorded
+                ' as plain F9. The &H8000 bit means the key is down right now.
+                Dim MyFlag As Integer = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf((GetAsyncKeyState(VK_ALT) And &H8000) <> 0, 4, 0)
                 If MyFlag = flagValueForToggle Then
                     frmMain.DefInstance.ToggleMode()
                     Return True
@@ -103,7 +103,7 @@ Module kbdHook
             ValueForToggle = Hookstruct.vkCode
 
             ' Not forget the keyflag. Need to add value of modifier keys.
-            flagValueForToggle = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf(GetAsyncKeyState(VK_ALT) = 1, 4, 0)
+            flagValueForToggle = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf((GetAsyncKeyState(VK_ALT) And &H8000) <> 0, 4, 0)
             NeedToCaptureValueForToggle = False
             frmMain.DefInstance.NotifyAcceptedKey(1)
 
@@ -113,7 +113,7 @@ Module kbdHook
 
             ' Similar process for VK_PTT
             If Hookstruct.vkCode = ValueForPTT And wParam = WM_KEYDOWN Then
-                Dim MyFlag As Integer = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf(GetAsyncKeyState(VK_ALT) = 1, 4, 0)
+                Dim MyFlag As Integer = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf((GetAsyncKeyState(VK_ALT) And &H8000) <> 0, 4, 0)
 
                 If MyFlag = flagValueForPTT Then
                     ' Key down only resumes from mode 3 and is passed on, so auto-repeated key
@@ -124,7 +124,7 @@ Module kbdHook
             End If
 
             If Hookstruct.vkCode = ValueForPTT And wParam = WM_KEYUP Then
-                Dim MyFlag As Integer = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf(GetAsyncKeyState(VK_ALT) = 1, 4, 0)
+                Dim MyFlag As Integer = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf((GetAsyncKeyState(VK_ALT) And &H8000) <> 0, 4, 0)
 
                 If MyFlag = flagValueForPTT Then
                     ' Releasing the key turns the mic off only from mode 1 or 2.
@@ -144,7 +144,7 @@ Module kbdHook
             ValueForPTT = Hookstruct.vkCode
 
             ' Not forget the keyflag. Need to add value of modifier keys.
-            flagValueForPTT = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf(GetAsyncKeyState(VK_ALT) = 1, 4, 0)
+            flagValueForPTT = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf((GetAsyncKeyState(VK_ALT) And &H8000) <> 0, 4, 0)
             NeedToCaptureValueForPTT = False
             frmMain.DefInstance.NotifyAcceptedKey(2)
 
@@ -153,7 +153,7 @@ Module kbdHook
 
         If ValueForDictToggle > 0 Then
             If Hookstruct.vkCode = ValueForDictToggle And wParam = WM_KEYDOWN Then
-                Dim MyFlag As Integer = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf(GetAsyncKeyState(VK_ALT) = 1, 4, 0)
+                Dim MyFlag As Integer = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf((GetAsyncKeyState(VK_ALT) And &H8000) <> 0, 4, 0)
                 If MyFlag = flagValueForDictToggle Then
                     frmMain.DefInstance.ToggleDictMode()
                     Return True
@@ -170,7 +170,7 @@ Module kbdHook
             ValueForDictToggle = Hookstruct.vkCode
 
             ' Not forget the keyflag. Need to add value of modifier keys.
-            flagValueForDictToggle = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf(GetAsyncKeyState(VK_ALT) = 1, 4, 0)
+            flagValueForDictToggle = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf((GetAsyncKeyState(VK_ALT) And &H8000) <> 0, 4, 0)
             NeedToCaptureValueForDictate = False
             frmMain.DefInstance.NotifyAcceptedKey(1)
 
@@ -180,7 +180,7 @@ Module kbdHook
 
             ' Similar process for VK_PTD
             If Hookstruct.vkCode = ValueForPTD And wParam = WM_KEYDOWN Then
-                Dim MyFlag As Integer = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf(GetAsyncKeyState(VK_ALT) = 1, 4, 0)
+                Dim MyFlag As Integer = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf((GetAsyncKeyState(VK_ALT) And &H8000) <> 0, 4, 0)
 
                 If MyFlag = flagValueForPTD Then
                     ' Press toggles dictation only when ApplicationState is True, release only
@@ -191,7 +191,7 @@ Module kbdHook
             End If
 
             If Hookstruct.vkCode = ValueForPTD And wParam = WM_KEYUP Then
-                Dim MyFlag As Integer = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf(GetAsyncKeyState(VK_ALT) = 1, 4, 0)
+                Dim MyFlag As Integer = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf((GetAsyncKeyState(VK_ALT) And &H8000) <> 0, 4, 0)
 
                 If MyFlag = flagValueForPTD Then
                     If frmMain.DefInstance.ApplicationState = False Then frmMain.DefInstance.ToggleDictMode()
@@ -206,7 +206,7 @@ Module kbdHook
             ValueForPTD = Hookstruct.vkCode
 
             ' Not forget the keyflag. Need to add value of modifier keys.
-            flagValueForPTD = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf(GetAsyncKeyState(VK_ALT) = 1, 4, 0)
+            flagValueForPTD = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf((GetAsyncKeyState(VK_ALT) And &H8000) <> 0, 4, 0)
             NeedToCaptureValueForPTD = False
             frmMain.DefInstance.NotifyAcceptedKey(2)
 

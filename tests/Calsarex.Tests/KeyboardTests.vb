@@ -77,7 +77,9 @@ Public Class KeyboardTests
 
         PressKeys("down 17", "down 145")
         Assert.IsFalse(Main.optMicrophoneOn.Checked)
-        PressKeys("up 145", "up 17", "down 145")
+        PressKeys("up 145", "up 17", "down 18", "down 145")
+        Assert.IsFalse(Main.optMicrophoneOn.Checked)
+        PressKeys("up 145", "up 18", "down 145")
         Assert.IsTrue(Main.optMicrophoneOn.Checked)
     End Sub
 
