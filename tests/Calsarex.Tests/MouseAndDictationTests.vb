@@ -25,28 +25,12 @@ Public Class MouseAndDictationTests
 
     Private Function ShowProgram() As frmMain
         Dim Main As frmMain = StartProgram()
-        Main.Show()
-        Pump(100)
         Dim Display As IntPtr = XOpenDisplay(IntPtr.Zero)
         XSetInputFocus(Display, Main.Handle, 2, IntPtr.Zero)
         XCloseDisplay(Display)
         Pump(100)
         Return Main
     End Function
-
-    ''' <summary>Adds a K command as a user does on the Edit tab: New, type the phrase, K, the action, Add.</summary>
-    Private Sub AddCommand(ByVal Main As frmMain, ByVal Phrase As String, ByVal Action As String)
-        Main.TabControl1.SelectedTab = Main.TabEditPage
-        Main.cmdNew.PerformClick()
-        Main.txtPhrase.Focus()
-        SendKeys.SendWait(Phrase)
-        ' Mono delivers the typed characters after the key-ups; this last key-up sees the phrase.
-        SendKeys.SendWait("{END}")
-        Main.optCTypeK.Checked = True
-        Main.EventTextField.Text = Action
-        Main.cmdAdd.PerformClick()
-        Pump(100)
-    End Sub
 
     Private Function Lines(ByVal Kind As String) As String()
         Return Array.FindAll(Win32Lines(), Function(Line) Line.StartsWith(Kind))
@@ -58,8 +42,7 @@ Public Class MouseAndDictationTests
         Main.chkMouseMovement.Checked = True
         Main.chkMouseJumpTo.Checked = True
         Main.chkMouseClock.Checked = True
-        Main.Unlock()
-        AddCommand(Main, "left click", "{MouseLeftClick}")
+        AddCommand("left click", "K", "{MouseLeftClick}")
         Main.optMicrophoneOn.Checked = True
         Cursor.Position = New Point(100, 200)
 
@@ -99,8 +82,7 @@ Public Class MouseAndDictationTests
     Public Sub DictationTypesTextRunsItsCommandsAndStops()
         Dim Main As frmMain = ShowProgram()
         ' The Options' dictation command box is hidden in this edition.
-        Main.Unlock()
-        AddCommand(Main, "start dictation", "{Start Dictation}")
+        AddCommand("start dictation", "K", "{Start Dictation}")
         Main.optMicrophoneOn.Checked = True
 
         Main.RC.Hear("start dictation")
@@ -130,9 +112,8 @@ Public Class MouseAndDictationTests
     <Test>
     Public Sub ReadingSpeaksTheClipboardPausesSkipsAndChangesRate()
         Dim Main As frmMain = ShowProgram()
-        Main.Unlock()
         For Each Phrase As String In {"read all text", "pause reading", "skip ahead", "resume reading", "read faster"}
-            AddCommand(Main, Phrase, "{" & Phrase & "}")
+            AddCommand(Phrase, "K", "{" & Phrase & "}")
         Next
         Main.optMicrophoneOn.Checked = True
         Clipboard.SetText("One. Two. Three. Four. Five. Six. Seven.")
