@@ -97,7 +97,7 @@ Public Module TestProgram
         Main.cmdNew.PerformClick()
         Main.txtPhrase.Text = Phrase
         ' The phrase is typed: its last key's KeyUp enables Add.
-        GetType(frmMain).GetMethod("txtPhrase_KeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, {Main.txtPhrase, New KeyEventArgs(Keys.A)})
+        GetType(frmMain).GetMethod("txtPhrase_KeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, {Main.txtPhrase, New KeyEventArgs(System.Windows.Forms.Keys.A)})
         CType(Main.Controls.Find("optCType" & Type, True)(0), RadioButton).Checked = True
         If Scope <> "" Then
             Main.optScopeSpecific.Checked = True
