@@ -121,6 +121,50 @@ Partial Public Class frmMain
         End If
     End Sub
 
+    ' The modifiers that record navigation has written down and not yet up, e.g. "CtrlShift".
+    Dim RecordedModifiers As String = ""
+
+    Private Sub EventTextField_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles EventTextField.KeyDown
+        ' While navigation is recorded, a key is written into the action box in the key-string
+        ' syntax instead of being typed. A modifier is written down with the first key pressed
+        ' under it, and up when it is released (KeyUp); other keys are typed as usual.
+        If chkRecordNavigation.CheckState <> CheckState.Checked Then Exit Sub
+        Dim KeyString As String
+        Select Case eventArgs.KeyCode
+            Case Keys.A To Keys.Z, Keys.D0 To Keys.D9
+                KeyString = LCase(Chr(eventArgs.KeyCode))
+            Case Keys.Tab, Keys.Up, Keys.Down, Keys.Left, Keys.Right, Keys.Home, Keys.End, Keys.Delete, Keys.F1 To Keys.F12
+                KeyString = "{" & eventArgs.KeyCode.ToString & "}"
+            Case Keys.Enter : KeyString = "{Enter}"
+            Case Keys.PageUp : KeyString = "{PgUp}"
+            Case Keys.PageDown : KeyString = "{PgDn}"
+            Case Keys.Escape : KeyString = "{Esc}"
+            Case Keys.Back : KeyString = "{Backspace}"
+            Case Keys.Space : KeyString = "{Spacebar}"
+            Case Else
+                Exit Sub
+        End Select
+        If eventArgs.Alt And InStr(RecordedModifiers, "Alt") = 0 Then KeyString = "{AltDown}" & KeyString : RecordedModifiers &= "Alt"
+        If eventArgs.Shift And InStr(RecordedModifiers, "Shift") = 0 Then KeyString = "{ShiftDown}" & KeyString : RecordedModifiers &= "Shift"
+        If eventArgs.Control And InStr(RecordedModifiers, "Ctrl") = 0 Then KeyString = "{CtrlDown}" & KeyString : RecordedModifiers &= "Ctrl"
+        EventTextField.SelectedText = KeyString
+        eventArgs.SuppressKeyPress = True
+    End Sub
+
+    Private Sub EventTextField_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles EventTextField.KeyUp
+        Dim Modifier As String
+        Select Case eventArgs.KeyCode
+            Case Keys.ControlKey : Modifier = "Ctrl"
+            Case Keys.ShiftKey : Modifier = "Shift"
+            Case Keys.Menu : Modifier = "Alt"
+            Case Else
+                Exit Sub
+        End Select
+        If InStr(RecordedModifiers, Modifier) = 0 Then Exit Sub
+        RecordedModifiers = Replace(RecordedModifiers, Modifier, "")
+        EventTextField.SelectedText = "{" & Modifier & "Up}"
+    End Sub
+
     Private Sub mnuActivate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuActivate.Click
         ' The release-code form opens without blocking this form and is given the current product
         ' ID.
