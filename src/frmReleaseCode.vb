@@ -20,7 +20,7 @@ Public Class frmReleaseCode
     End Sub
     Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
 
-        System.Windows.Forms.Form.ActiveForm.Close()
+        Me.Close()
     End Sub
 
     Private Sub txtSegment1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSegment1.KeyUp
