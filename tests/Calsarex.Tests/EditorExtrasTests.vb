@@ -153,7 +153,7 @@ Public Class EditorExtrasTests
         Start.EnvironmentVariables("WIN32_STUB_LOG") = Path.Combine(Home, "win32.log")
         Using Program As Process = Process.Start(Start)
             Assert.AreEqual("say: Hello. Calsarex is ready.", Program.StandardOutput.ReadLine())
-            Dim Window As String = Run("xdotool", "search --sync --name ""^Calsarex for iTunes Edition Lite$""")
+            Dim Window As String = Run("xdotool", "search --sync --onlyvisible --pid " & Program.Id & " --name ""^Calsarex for iTunes Edition Lite$""")
             Run("xdotool", "windowmove --sync " & Window & " 300 200")
             Run("xdotool", "mousemove --sync " & (305 + ExitButton.X) & " " & (205 + ExitButton.Y) & " click 1")
             Assert.IsTrue(Program.WaitForExit(20000))
