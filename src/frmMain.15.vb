@@ -130,7 +130,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub frmMain_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmMain_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.MouseEnter
 
 
         ShowIfFaded()
@@ -139,7 +139,7 @@ Partial Public Class frmMain
 
     Private Declare Function ReleaseCapture Lib "user32" () As Boolean
 
-    Private Sub frmMain_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub frmMain_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
 
         If e.Button = System.Windows.Forms.MouseButtons.Left Then
             ReleaseCapture()
@@ -147,9 +147,9 @@ Partial Public Class frmMain
             ' WM_NCLBUTTONDOWN with HTCAPTION (2) then makes a drag anywhere on the form move the
             ' window as if the title bar were dragged.
             Win32API.SendMessage(Me.Handle.ToInt32(), WM_NCLBUTTONDOWN, 2, 0)
-            ' Same restore as ShowIfFaded, applied to the active form.
-            If System.Windows.Forms.Form.ActiveForm.Opacity < 100 Then
-                System.Windows.Forms.Form.ActiveForm.Opacity = 100
+            ' Same restore as ShowIfFaded, applied to this form, the one pressed.
+            If Me.Opacity < 100 Then
+                Me.Opacity = 100
             End If
             StartFadeTimer = FlashLogoTimer
         End If
