@@ -225,16 +225,16 @@ Partial Public Class frmMain
             ' The small region is applied first. The big region replaces it only in full-window
             ' mode once ThisIsInitialized is set, so before initialization the window keeps the
             ' small shape even in full-window mode.
-            Win32API.SetWindowRegion(Me.Handle, SmallRegion, 0)
+            Win32API.SetWindowRegion(Me.Handle, CopyOfRegion(SmallRegion), 0)
 
             If FullWindow = True Then
                 If ThisIsInitialized = True Then
-                    Win32API.SetWindowRegion(Me.Handle, BigRegion, 0)
+                    Win32API.SetWindowRegion(Me.Handle, CopyOfRegion(BigRegion), 0)
                 Else
-                    Win32API.SetWindowRegion(Me.Handle, SmallRegion, 0)
+                    Win32API.SetWindowRegion(Me.Handle, CopyOfRegion(SmallRegion), 0)
                 End If
             Else
-                Win32API.SetWindowRegion(Me.Handle, SmallRegion, 0)
+                Win32API.SetWindowRegion(Me.Handle, CopyOfRegion(SmallRegion), 0)
             End If
 
             cmdFullWindow.Visible = False
@@ -362,6 +362,15 @@ ExitAddr:
         Next y
 
         Return region
+    End Function
+
+    ''' <summary>
+    ''' SetWindowRgn takes the region it is given and deletes the one it replaces, so the window
+    ''' gets a copy and BigRegion and SmallRegion stay valid for the next switch.
+    ''' </summary>
+    Private Function CopyOfRegion(ByVal Region As IntPtr) As IntPtr
+        CopyOfRegion = Win32API.CreateRectangleRegion(0, 0, 0, 0)
+        Win32API.CombineRegion(CopyOfRegion, Region, IntPtr.Zero, Win32API.CombineRegionOptions.RGN_COPY)
     End Function
 
     Private Sub cmdApplySkin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdApplySkin.Click

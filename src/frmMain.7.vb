@@ -57,7 +57,7 @@ Partial Public Class frmMain
             ' The expanded editor never fades and is forced to full opacity.
             OkToFade = False
             If SkinLoaded Then
-                Win32API.SetWindowRegion(Me.Handle, BigRegion, 0)
+                Win32API.SetWindowRegion(Me.Handle, CopyOfRegion(BigRegion), 0)
                 Me.BackgroundImage = Image.FromFile(ApplicationSkin.GetBaseImage())
                 Me.Height = ApplicationSkin.GetBaseImageHeight()
                 Me.Width = ApplicationSkin.GetBaseImageWidth()
@@ -100,7 +100,7 @@ Partial Public Class frmMain
         Else
             If SkinLoaded Then btnMenu.Image = Image.FromFile(ApplicationSkin.GetMenuImage)
             If SkinLoaded Then
-                Win32API.SetWindowRegion(Me.Handle, SmallRegion, 0)
+                Win32API.SetWindowRegion(Me.Handle, CopyOfRegion(SmallRegion), 0)
                 Me.BackgroundImage = Image.FromFile(ApplicationSkin.GetSmallBaseImage)
             Else
                 cmdFullWindow.Text = ">>"
