@@ -290,8 +290,6 @@ ExitAddr:
         LoadSkin = False
 
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle
-        ' The plain window has no region; one left by a skin applied before would clip it.
-        Win32API.SetWindowRegion(Me.Handle, IntPtr.Zero, 0)
 
         Me.BackgroundImage = Nothing
         ' These are the fixed pixel positions of the plain layout, used whenever no skin is
