@@ -15,19 +15,7 @@ Imports Key = System.Windows.Forms.Keys
 ''' </remarks>
 <TestFixture>
 Public Class EditorExtrasTests
-
-    Private Main As frmMain
-
-    <SetUp>
-    Public Sub Start()
-        Main = StartProgram()
-        Main.optMicrophoneOn.Checked = True
-    End Sub
-
-    <TearDown>
-    Public Sub Close()
-        StopProgram()
-    End Sub
+    Inherits ProgramTests
 
     ''' <summary>Raises a key event (OnKeyDown, OnKeyUp) of a control, as a key pressed there does.</summary>
     Private Sub KeyEvent(ByVal Target As Control, ByVal Name As String, ByVal ParamArray Pressed() As Key)

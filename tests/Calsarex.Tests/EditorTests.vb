@@ -4,19 +4,7 @@ Imports Calsarex
 ''' <summary>Jobs 15, 16, 21 and 22: the Edit tab, options kept across a restart, built-in command sets.</summary>
 <TestFixture>
 Public Class EditorTests
-
-    Private Main As frmMain
-
-    <SetUp>
-    Public Sub Start()
-        Main = StartProgram()
-        Main.optMicrophoneOn.Checked = True
-    End Sub
-
-    <TearDown>
-    Public Sub Close()
-        StopProgram()
-    End Sub
+    Inherits ProgramTests
 
     Private Sub SelectNode(ByVal FullPath As String)
         Main.TabControl1.SelectedTab = Main.TabEditPage

@@ -4,10 +4,10 @@ Imports Calsarex
 ''' <summary>Jobs 18-20: commands imported from the web stand-in, dialog buttons and iTunes playlists as commands.</summary>
 <TestFixture>
 Public Class ImportAndDialogTests
+    Inherits ProgramTests
 
     ' Mono reads http_proxy once, at the program's first web request, so one port serves the run.
     Private Shared ReadOnly Port As Integer = FreePort()
-    Private Main As frmMain
     Private Server As Process
 
     Private Shared Function FreePort() As Integer
@@ -17,18 +17,15 @@ Public Class ImportAndDialogTests
         Probe.Stop()
     End Function
 
-    <SetUp>
-    Public Sub Start()
+    Public Overrides Sub Start()
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & Port)
-        Main = StartProgram()
-        Main.optMicrophoneOn.Checked = True
+        MyBase.Start()
     End Sub
 
-    <TearDown>
-    Public Sub Close()
+    Public Overrides Sub Close()
         If Server IsNot Nothing Then Server.Kill() : Server.WaitForExit() : Server = Nothing
         Environment.SetEnvironmentVariable("ITUNES_STUB_PLAYLISTS", Nothing)
-        StopProgram()
+        MyBase.Close()
     End Sub
 
     ''' <summary>Starts the web stand-in (stubs/www) on Port, serving its own pages or those under Data.</summary>

@@ -131,3 +131,21 @@ Public Module TestProgram
     End Function
 
 End Module
+
+''' <summary>A fixture whose tests each start the program with the microphone on and stop it after.</summary>
+Public MustInherit Class ProgramTests
+
+    Protected Main As frmMain
+
+    <SetUp>
+    Public Overridable Sub Start()
+        Main = StartProgram()
+        Main.optMicrophoneOn.Checked = True
+    End Sub
+
+    <TearDown>
+    Public Overridable Sub Close()
+        StopProgram()
+    End Sub
+
+End Class

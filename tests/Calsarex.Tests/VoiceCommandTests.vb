@@ -3,19 +3,7 @@ Imports Calsarex
 ''' <summary>Jobs 2-6 and 9-11: each kind of voice command runs its action through RC_Recognition.</summary>
 <TestFixture>
 Public Class VoiceCommandTests
-
-    Private Main As frmMain
-
-    <SetUp>
-    Public Sub Start()
-        Main = StartProgram()
-        Main.optMicrophoneOn.Checked = True
-    End Sub
-
-    <TearDown>
-    Public Sub Close()
-        StopProgram()
-    End Sub
+    Inherits ProgramTests
 
     ''' <summary>The user leaves the attention word's box in Options, which makes its command.</summary>
     Private Sub LeaveAttentionWord()
