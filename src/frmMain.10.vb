@@ -443,7 +443,7 @@ Partial Public Class frmMain
             CommandList.Add(CommandDefinition.GetScope & "\" & CommandDefinition.GetRuleName, CommandDefinition)
             CommandScope(CommandDefinition.GetID) = CommandScope(CommandDefinition.GetID) & CommandDefinition.GetScope & "|"
             i = i + 1
-            CommandDefinition = New CommandClass(i, "begin playing", "K", "", False, "", "{Spacebar}", False, 1, "A", "iTunes", "", False)
+            CommandDefinition = New CommandClass(i, "begin playing", "K", "begin playing", False, "", "{Spacebar}", False, 1, "A", "iTunes", "", False)
             CommandList.Add(CommandDefinition.GetScope & "\" & CommandDefinition.GetRuleName, CommandDefinition)
             CommandScope(CommandDefinition.GetID) = CommandScope(CommandDefinition.GetID) & CommandDefinition.GetScope & "|"
             i = i + 1
@@ -1128,10 +1128,10 @@ CreateCommandErr:       'if we encounter an error on the command
         ' added before the failing one; a command whose Add failed is not in it.
         commandEnumerator = CommandList.GetEnumerator()
         While commandEnumerator.MoveNext()
-            ' A stored command's GetPhrase is compared with the failing command's GetRuleName. The
-            ' duplicate message appears only when these two strings are equal. If they are not,
-            ' the loop runs to the end and execution drops into CreateCommandFailed.
-            If commandEnumerator.Value.GetPhrase = CommandDefinition.GetRuleName Then
+            ' A stored command with the failing command's scope and rule name, the parts of its
+            ' key, shows the duplicate message. If there is none, the loop runs to the end and
+            ' execution drops into CreateCommandFailed.
+            If commandEnumerator.Value.GetRuleName = CommandDefinition.GetRuleName And commandEnumerator.Value.GetScope = CommandDefinition.GetScope Then
                 MsgBox("Error. Duplicate Command Phrase [" & CommandDefinition.GetRuleName & "]", WM_CLOSE)
                 ' This returns without calling WriteCommandsToFile and without ending the
                 ' application. CommandList then holds only the commands added before the rejected

@@ -65,11 +65,11 @@ Partial Public Class frmMain
         Try
             sup = Registry.LocalMachine.OpenSubKey(txtSpace)
             ' A missing key makes sup Nothing, so this throws and the catch returns "". A missing
-            ' value makes x Nothing, so ToString throws while sup is set, and the result stays
-            ' Nothing. Len(Nothing) is 0, so callers treat both cases as empty.
+            ' value makes x Nothing, so ToString throws after the key is closed, and the result
+            ' stays Nothing. Len(Nothing) is 0, so callers treat both cases as empty.
             x = sup.GetValue(txtKey)
-            GetRegistryKey = x.ToString
             sup.Close()
+            GetRegistryKey = x.ToString
         Catch ex As Exception
             If sup Is Nothing Then
                 GetRegistryKey = ""
@@ -91,8 +91,8 @@ Partial Public Class frmMain
         Try
             sup = Registry.CurrentUser.OpenSubKey(txtSpace)
             x = sup.GetValue(txtKey)
-            GetCurrentUserRegistryKey = x.ToString
             sup.Close()
+            GetCurrentUserRegistryKey = x.ToString
         Catch ex As Exception
             GetCurrentUserRegistryKey = ""
         End Try

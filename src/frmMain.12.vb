@@ -16,6 +16,7 @@ Partial Public Class frmMain
         Dim CommandType, CommandRuleName As String
         Dim CommandVCD As CommandClass
         Dim HeardWord As String
+        Dim SayNothing As Boolean = False
         Dim NodeIndex, CountOfTreeViewNodes As Integer
         Dim FilesInScope() As String
         Const SB_PAGEDOWN As Integer = 3
@@ -97,7 +98,7 @@ Partial Public Class frmMain
                 ElseIf HeardWord = "standby" Then
                     GoToStandByMode()
                     Exit Sub
-                ElseIf Result.PhraseInfo.GetText(0, -1, True) = "end of document" Then
+                ElseIf HeardWord = "end of document" Then
                     MySendKeys.Send("^({End})")
                 ElseIf HeardWord = "end of line" Then
                     MySendKeys.Send("{End}")
@@ -182,8 +183,9 @@ Partial Public Class frmMain
                             GoTo HEREERE
                         End If
                     End If
-                    ' Text that matched no dictation phrase or macro is typed as spoken.
-                    MySendKeys.Send(Result.PhraseInfo.GetText)
+                    ' Text that matched no dictation phrase or macro is typed as spoken: each
+                    ' character with a meaning in a key string is sent in braces, as itself.
+                    MySendKeys.Send(System.Text.RegularExpressions.Regex.Replace(Result.PhraseInfo.GetText, "[+^%~(){}@]", "{$0}"))
                     ' A trailing comma gets one space and a trailing period two. Example: "Hello."
                     ' is sent as "Hello." followed by two spaces.
                     If Mid(Result.PhraseInfo.GetText, Len(Result.PhraseInfo.GetText), 1) = "," Then
@@ -312,15 +314,15 @@ HEREERE:
             If CurrentCommand = "y" Or CurrentCommand = "Yes" Then
                 'WE NEED TO CONFIRM THAT THE COMMAND IS CORRECT AND IT WAS SPOKEN
                 CommandVCD = ConfirmingThisCommand
-                ' Clearing the Say text means the confirmed command speaks nothing at the end of
-                ' this handler.
-                CommandVCD.SetSay("")
+                ' The confirmed command speaks nothing at the end of this handler; its stored Say
+                ' text stays for later runs.
+                SayNothing = True
                 ConfirmingThisCommand = Nothing
                 NeedToConfirmCommand = False
             Else
                 If CurrentCommand = "n" Or CurrentCommand = "No" Or CurrentCommand = "{Esc}" Then
                     ConfirmingThisCommand = Nothing
-                    CommandVCD.SetSay("")
+                    SayNothing = True
                     NeedToConfirmCommand = False
                     Exit Sub
                 Else
@@ -569,11 +571,11 @@ MOUSEEVENT:
                             mProcesses = Process.GetProcesses
                             'Loop through the process collection.
                             NeverFoundCurrentWindowYet = False
-                            ' "Next" means the process after the foreground window's owner in
-                            ' Process.GetProcesses order, not Z-order. If the foreground window
-                            ' belongs to the last process listed, nothing switches.
+                            ' "Next" means the next process with a main window after the foreground
+                            ' window's owner in Process.GetProcesses order, not Z-order. If none
+                            ' follows it, nothing switches.
                             For Each mProcess In mProcesses
-                                If NeverFoundCurrentWindowYet Then
+                                If NeverFoundCurrentWindowYet And Not mProcess.MainWindowHandle.Equals(IntPtr.Zero) Then
                                     Win32API.ShowWindow(mProcess.MainWindowHandle, ShowWindows.SW_SHOWNORMAL)
                                     Win32API.SetForegroundWindow(mProcess.MainWindowHandle)
                                     Win32API.BringWindowToTop(mProcess.MainWindowHandle)
@@ -595,9 +597,9 @@ MOUSEEVENT:
                             PrevPrevWindowHandle = Nothing
                             mProcesses = Process.GetProcesses
                             WindowCountForPrev = 0
-                            ' Remembers the main window handle of the previous process in the
-                            ' list. If the foreground window's process is listed first,
-                            ' WindowCountForPrev is 0 and nothing switches.
+                            ' Remembers the main window handle of the previous process with a
+                            ' window in the list. If none comes before the foreground window's
+                            ' process, WindowCountForPrev is 0 and nothing switches.
                             For Each mProcess In mProcesses
                                 If ForegroundWindowHandleP.Equals(mProcess.MainWindowHandle) Then
                                     If WindowCountForPrev > 0 Then
@@ -607,8 +609,10 @@ MOUSEEVENT:
                                         Exit For
                                     End If
                                 End If
-                                WindowCountForPrev = WindowCountForPrev + 1
-                                PrevPrevWindowHandle = mProcess.MainWindowHandle
+                                If Not mProcess.MainWindowHandle.Equals(IntPtr.Zero) Then
+                                    WindowCountForPrev = WindowCountForPrev + 1
+                                    PrevPrevWindowHandle = mProcess.MainWindowHandle
+                                End If
                             Next
                         Case Is = "{closewindow}"
                             'closes the current window
@@ -648,7 +652,8 @@ MOUSEEVENT:
                             Dim AllTheWords() As String
                             Dim SayingEntire, PossibleName As String
                             Dim lll As Integer
-                            SayingEntire = Result.Alternates(3, 0, -1).Item(2).PhraseInfo.GetText
+                            ' The engine may return fewer than the three alternates asked for.
+                            If Result.Alternates(3, 0, -1).Count > 2 Then SayingEntire = Result.Alternates(3, 0, -1).Item(2).PhraseInfo.GetText
                             AllTheWords = Split(Result.PhraseInfo.GetText, " ")
                             For lll = 0 To CheckThis.Length - 1
                                 If Mid(CheckThis(lll), 1, 1) = "$" Then
@@ -659,7 +664,6 @@ MOUSEEVENT:
                             For Each mProcess In mProcesses
                                 'Set window info if the handle is different from this window.
                                 If InStr(LCase(mProcess.MainWindowTitle), LCase(PossibleName)) > 0 Then
-                                    MsgBox("Switching")
                                     Win32API.ShowWindow(mProcess.MainWindowHandle, ShowWindows.SW_SHOWNORMAL)
                                     Win32API.SetForegroundWindow(mProcess.MainWindowHandle)
                                     Win32API.BringWindowToTop(mProcess.MainWindowHandle)
@@ -688,7 +692,7 @@ MOUSEEVENT:
                                 End If
                             Next
                             If FoundTheWindowIWantedToSwitchTo = False Then
-                                CommandVCD.SetSay("")
+                                SayNothing = True
                                 Voice.Speak("Sorry.  Unable to find window called " & KeepThisWindowTitle & ".", SpeechVoiceSpeakFlags.SVSFPurgeBeforeSpeak)
                             End If
                         Case Is = "{scroll down}"
@@ -905,7 +909,7 @@ MOUSEEVENT:
 
         ' With audio feedback the response is spoken synchronously. The purge window is held open
         ' 2000 ticks during speech and 50 ticks after, so the program ignores its own voice.
-        If chkSayThis.Checked = True AndAlso Len(Trim(CommandVCD.GetSay)) > 0 Then
+        If chkSayThis.Checked = True AndAlso Not SayNothing AndAlso Len(Trim(CommandVCD.GetSay)) > 0 Then
             If chkAudioFeedback.Checked = True Then
                 ComputerIsTalkingNow = True
                 PurgeRecognitionUntilTimer = FlashLogoTimer + 2000

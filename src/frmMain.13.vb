@@ -5,21 +5,23 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     Public Sub SendKey(ByVal bKey As Byte)
-        Dim GInput() As GENERALINPUT
+        Dim GInput(1) As GENERALINPUT
         Dim KInput As KEYBDINPUT
         KInput = New KEYBDINPUT
         KInput.wVk = bKey
         KInput.dwFlags = 0
         GInput(0).dwType = 1
+        GInput(0).xi = KInput
         KInput.wVk = bKey
         KInput.dwFlags = 2
         GInput(1).dwType = 1
-        SendInput(2, GInput(0), Len(GInput(0)))
+        GInput(1).xi = KInput
+        SendInput(2, GInput, System.Runtime.InteropServices.Marshal.SizeOf(GInput(0)))
     End Sub
 
     Public Sub PressKeyVK(ByVal keyPress As enumKeys)
-        Win32API.keybd_event(179, Win32API.MapVirtualKey(179, 0), 1, 0)
-        Win32API.keybd_event(179, Win32API.MapVirtualKey(179, 0), 3, 0)
+        Win32API.keybd_event(keyPress, Win32API.MapVirtualKey(keyPress, 0), 1, 0)
+        Win32API.keybd_event(keyPress, Win32API.MapVirtualKey(keyPress, 0), 3, 0)
     End Sub
 
     ''' <summary>
@@ -88,8 +90,8 @@ Partial Public Class frmMain
                 ReDim Preserve CommandScope(NewCommand.GetID() + 100)
             End If
             CommandList.Add(NewCommand.GetScope() & "\" & NewCommand.GetRuleName(), NewCommand)
-            ' The scope is appended only if the text is not already in this ID's list.
-            If InStr(CommandScope(NewCommand.GetID()), NewCommand.GetScope()) = 0 Then
+            ' The scope is appended only if it is not already an entry of this ID's list.
+            If InStr("|" & CommandScope(NewCommand.GetID()), "|" & NewCommand.GetScope() & "|") = 0 Then
                 CommandScope(NewCommand.GetID()) &= NewCommand.GetScope() & "|"
             End If
             CommandNames(NewCommand.GetID()) = NewCommand.GetRuleName()
@@ -117,7 +119,9 @@ Partial Public Class frmMain
             End If
         Loop
         If Found Then
-            CommandNames(CurrentID) = ""
+            ' The ID's name stays while another scope still holds the same phrase.
+            CommandScope(CurrentID) = Mid(Replace("|" & CommandScope(CurrentID), "|" & MyScope & "|", "|"), 2)
+            If Len(CommandScope(CurrentID)) = 0 Then CommandNames(CurrentID) = ""
             ' Removal happens after the loop has exited, so the enumerator is no longer in use.
             CommandList.Remove(MyScope & "\" & CurrentRuleName)
         End If
@@ -307,7 +311,7 @@ Partial Public Class frmMain
                         CurrentRuleName = Microsoft.VisualBasic.Trim(Replace(ic.Value.GetPhrase(), "+", ""))
                         CurrentScopeName = ic.Value.GetScope()
                         If TreeNode.Text = CurrentScopeName Then
-                            CommandsToDelete = CommandsToDelete & CurrentScopeName & "\" & CurrentRuleName & "|"
+                            CommandsToDelete = CommandsToDelete & CurrentScopeName & "\" & ic.Value.GetRuleName() & "|"
                             ' This updates only the slot arrays. The CommandList entry is removed
                             ' later by key.
                             DeleteThisCommand(CurrentRuleName, CurrentScopeName)

@@ -62,6 +62,7 @@ Partial Public Class frmMain
             thisScope = CommandListEnumerator.Value.GetScope
             If nodeNew.FullPath = thisScopeQualifiedRule Then
                 thisRuleName = CommandListEnumerator.Value.GetName
+                thisSearchRule = CommandListEnumerator.Key
                 thisID = CommandListEnumerator.Value.GetID
                 thisComType = CommandListEnumerator.Value.GetcomType
                 thisNode = thisScope
@@ -82,9 +83,9 @@ Partial Public Class frmMain
                                                     txtSayThis.Text, False)
 
 
-        ' The stored command is keyed as scope & "\" & rule name. An existing entry is edited in
-        ' place through its setters; otherwise the newly built command is added under that key.
-        thisSearchRule = actualyUpdateThisRule.GetScope & "\" & actualyUpdateThisRule.GetRuleName
+        ' The stored command is keyed as scope & "\" & rule name. The matched entry is edited in
+        ' place through its setters, then filed again under the key its new scope and phrase give;
+        ' otherwise the newly built command is added.
         If CommandList.Contains(thisSearchRule) Then
             CommandList(thisSearchRule).SetKeys(EventTextField.Text)
             CommandList(thisSearchRule).SetSay(Trim(txtSayThis.Text))
@@ -98,6 +99,11 @@ Partial Public Class frmMain
             ' checked.
             CommandList(thisSearchRule).SetcomType(IIf(CommandList(thisSearchRule).GetcomType = "S", "S", IIf(optCTypeK.Checked, "K", IIf(optCTypeD.Checked, "D", IIf(optCTypeM.Checked, "M", IIf(optCTypeL.Checked, "L", IIf(optCTypeE.Checked, "S", "C")))))))
             CommandList(thisSearchRule).SetMisc(IIf(chkMisc.CheckState = CheckState.Checked, True, False))
+            CommandList(thisSearchRule).SetName(actualyUpdateThisRule.GetName)
+            actualyUpdateThisRule = CommandList(thisSearchRule)
+            CommandList.Remove(thisSearchRule)
+            CommandScope(thisID) = Mid(Replace("|" & CommandScope(thisID), "|" & thisNode & "|", "|"), 2)
+            CommandList(actualyUpdateThisRule.GetScope & "\" & actualyUpdateThisRule.GetRuleName) = actualyUpdateThisRule
         Else
             CommandList.Add(thisSearchRule, actualyUpdateThisRule)
         End If

@@ -167,7 +167,9 @@ Partial Public Class frmMain
             TRCA = Split(TransparentColor, ",")
 
             'This draws the region of the form based on the skin small image to be used
-            'when not in full window mode.
+            'when not in full window mode. The regions of a skin loaded before are deleted first.
+            Win32API.DeleteObject(SmallRegion)
+            Win32API.DeleteObject(BigRegion)
             SmallRegion = SkinForm(Me, New Bitmap(ApplicationSkin.GetSmallBaseImage), Color.FromArgb(Val(TRCA(0)), Val(TRCA(1)), Val(TRCA(2))))
             ' SkinFormSize holds the result of the SkinForm call just before, so this must stay
             ' right after it; the next SkinForm call overwrites it.
@@ -199,6 +201,9 @@ Partial Public Class frmMain
             'This draws the region of the form based on the skin image to be used
             'when in full window mode.
             BigRegion = SkinForm(Me, EditedImage.GetThumbnailImage(EditedImage.Width, EditedImage.Height, Nothing, Nothing), Color.FromArgb(Val(TRCA(0)), Val(TRCA(1)), Val(TRCA(2))))
+            GraphicMeta.Dispose()
+            EditedImage.Dispose()
+            OriginalImage.Dispose()
             ' SkinFormSize holds the largest opaque pixel index, not a pixel count. A last opaque
             ' pixel at (399, 299) gives a full-window size of 419 x 329.
             ApplicationSkin.SetBaseImageSize(SkinFormSize.X + 20, SkinFormSize.Y + 30)
@@ -290,6 +295,8 @@ ExitAddr:
         LoadSkin = False
 
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedSingle
+        ' The plain layout has no window region, so a previous skin's shape no longer clips it.
+        Win32API.SetWindowRegion(Me.Handle, IntPtr.Zero, True)
 
         Me.BackgroundImage = Nothing
         ' These are the fixed pixel positions of the plain layout, used whenever no skin is

@@ -262,7 +262,7 @@ ImportError:
         Dim httpStreamReader As System.IO.StreamReader
 
         httpRequest = System.Net.HttpWebRequest.Create(XMLFileURL)
-
+        On Error GoTo ImportListError
         httpRequest.Method = "GET"
         httpResponse = httpRequest.GetResponse()
         responseStream = httpResponse.GetResponseStream()
@@ -280,7 +280,7 @@ ImportError:
 
                 If Len(Trim(ProgramName)) > 0 Then
                     ProgramInfo = Split(Trim(ProgramName), "|")
-                    If UBound(ProgramInfo) >= 1 Then
+                    If UBound(ProgramInfo) >= 3 Then
 
                         LogicScreen = ""
                         LogicApp = ""
@@ -302,7 +302,9 @@ ImportError:
                 End If
             Next ProgramName
         End If
-
+        Exit Sub
+ImportListError:
+        Voice.Speak("Unable to get list of commands from e speaking website", SpeechLib.SpeechVoiceSpeakFlags.SVSFlagsAsync)
     End Sub
 
     Private Sub cmdImportCommands_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdImportCommands.Click
@@ -479,7 +481,9 @@ ImportErrorGames:
         End If
     End Sub
 
-    Private Sub txtDictationCommand_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDictationCommand.ModifiedChanged
+    ' Not wired to ModifiedChanged, which fires at the first keystroke: the command is made from
+    ' the finished text when the box loses focus, as for the attention command.
+    Private Sub txtDictationCommand_Changed(ByVal sender As Object, ByVal e As System.EventArgs)
         If Len(txtDictationCommand.Text) > 1 Then
             CheckAndAddToCommandList(txtDictationCommand.Text, "{Start Dictation}", "S", txtDictationResponse.Text, "Global", False, "")
             WriteCommandsToFile()

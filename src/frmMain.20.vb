@@ -8,8 +8,10 @@ Partial Public Class frmMain
 #End Region
 
 	Private Structure GENERALINPUT
-		Dim dwType As Long
-		Dim xi() As IntPtr
+		Dim dwType As Integer
+		Dim xi As KEYBDINPUT
+		' MOUSEINPUT, the largest record of the Win32 union, is 8 bytes longer than KEYBDINPUT.
+		Dim UnionPadding1, UnionPadding2 As Integer
 	End Structure
 
 	Private Structure MOUSEINPUT
@@ -22,11 +24,11 @@ Partial Public Class frmMain
 	End Structure
 
 	Private Structure KEYBDINPUT
-		Public wVk As Integer
-		Public wScan As Integer
-		Public dwFlags As Long
-		Public time As Long
-		Public dwExtraInfo As Long
+		Public wVk As Short
+		Public wScan As Short
+		Public dwFlags As Integer
+		Public time As Integer
+		Public dwExtraInfo As IntPtr
 	End Structure
 
 	Private Structure HARDWAREINPUT
@@ -121,7 +123,7 @@ Public Class vScope
     Dim OldScope As String = ""
     Dim ScopeNeedsChecked As Boolean = True
     Dim ThisScopeIs As Boolean = True
-    Dim AvoidScopes() As String
+    Dim AvoidScopes() As String = {}
     Dim ScopeErrorReport As String = ""
     ''' <summary>
     ''' Adds one line per call; call ResetScopeErrorReport first to clear old lines and write the

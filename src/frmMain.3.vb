@@ -727,8 +727,8 @@ Partial Public Class frmMain
             MsgBox("Error loading Grammar objects! Please make sure SAPI5.1 is correctly installed.", MsgBoxStyle.Critical)
         End Try
 
-        ' An exception retries the whole step with no limit. Exit Do is reached only after the
-        ' file exists or has been created without error.
+        ' The step runs once. An exception leaves the file missing, and the grammar load below
+        ' then reports the error.
         Do
             Try
                 ' Dir returns an empty string for a missing file, so the command file is created
@@ -747,6 +747,7 @@ Partial Public Class frmMain
                 End If
                 Exit Do
             Catch e As Exception
+                Exit Do
             End Try
         Loop
 

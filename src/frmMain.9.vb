@@ -171,7 +171,7 @@ Partial Public Class frmMain
                 End If
                 CommandNames(CE.Value.GetID) = CE.Value.GetRuleName
                 'Record the scope(active application) for this command.
-                If InStr(CommandScope(CE.Value.GetID), CE.Value.GetScope) = 0 Then
+                If InStr("|" & CommandScope(CE.Value.GetID), "|" & CE.Value.GetScope & "|") = 0 Then
                     ' Each scope is appended with a trailing "|". For example, "Global|iTunes|"
                     ' splits into "Global", "iTunes" and an empty last element.
                     CommandScope(CE.Value.GetID) += CE.Value.GetScope + "|"

@@ -250,9 +250,9 @@ Inherits System.Windows.Forms.Form
 
 #Region "Copied Code for Mouse Control"
 
-		Private Declare Function SendInput Lib "user32.dll" (ByVal nInputs As Long, ByVal pInputs As GENERALINPUT, ByVal cbSize As Long) As Long
+		Private Declare Function SendInput Lib "user32.dll" (ByVal nInputs As Integer, ByVal pInputs() As GENERALINPUT, ByVal cbSize As Integer) As Integer
 
-		Private Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByVal pDst As IntPtr, ByRef pSrc As IntPtr, ByVal ByteLen As Long)
+		Private Declare Sub CopyMemory Lib "kernel32" Alias "RtlMoveMemory" (ByVal pDst As IntPtr, ByRef pSrc As IntPtr, ByVal ByteLen As IntPtr)
 
 #End Region
 
@@ -272,7 +272,7 @@ Inherits System.Windows.Forms.Form
 		''' target hangs, this only queues the message and returns at once. Nothing the handler
 		''' returns is seen, and the message may run after later code here.
 		''' </summary>
-		Private Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hWnd As IntPtr, ByVal wMsg As Long, ByVal wParam As Long, ByVal lParam As Long) As Long
+		Private Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As Integer
 		''' <summary>
 		''' Synchronous: the callback runs for every descendant, not only direct children, before
 		''' this returns. Returning False from it stops the walk early. The delegate must stay
@@ -438,8 +438,8 @@ Inherits System.Windows.Forms.Form
 		''' </summary>
 		Private Const EM_LINESCROLL As Integer = &HB6
 		Private Const EM_SETREADONLY As Integer = &HCF
-		Private Const CB_FINDSTRING As Integer = &H40C
-		Private Const CB_SHOWDROPDOWN As Integer = &H40F
+		Private Const CB_FINDSTRING As Integer = &H14C
+		Private Const CB_SHOWDROPDOWN As Integer = &H14F
 		''' <summary>
 		''' Sets a minimum width in pixels. The list is never drawn narrower than the combo box
 		''' itself.

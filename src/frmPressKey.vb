@@ -6,7 +6,7 @@ Public Class frmPressKey
     ''' <summary>
     ''' The window closes itself as soon as focus leaves it.
     ''' </summary>
-    Private Sub TerminateThis(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Leave
+    Private Sub TerminateThis(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
         Me.Close()
     End Sub
 

@@ -53,8 +53,8 @@ Module kbdHook
     Public Declare Function UnhookWindowsHookEx Lib "user32" (ByVal hHook As Integer) As Integer
     Public Declare Function SetWindowsHookEx Lib "user32" Alias "SetWindowsHookExA" (ByVal idHook As Integer, ByVal lpfn As KeyboardHookDelegate, ByVal hmod As Integer, ByVal dwThreadId As Integer) As Integer
     Private Declare Function GetAsyncKeyState Lib "user32" (ByVal vKey As Integer) As Integer
-    Private Declare Function CallNextHookEx Lib "user32" (ByVal hHook As Integer, ByVal nCode As Integer, ByVal wParam As Integer, ByVal lParam As KBDLLHOOKSTRUCT) As Integer
-    Private Declare Function timeGetTime Lib "winmm.dll" () As Long
+    Private Declare Function CallNextHookEx Lib "user32" (ByVal hHook As Integer, ByVal nCode As Integer, ByVal wParam As Integer, ByRef lParam As KBDLLHOOKSTRUCT) As Integer
+    Private Declare Function timeGetTime Lib "winmm.dll" () As Integer
 
 
     ''' <summary>
@@ -127,10 +127,11 @@ Module kbdHook
                 Dim MyFlag As Integer = IIf((GetAsyncKeyState(VK_SHIFT) And &H8000) <> 0, 1, 0) + IIf((GetAsyncKeyState(VK_CONTROL) And &H8000) <> 0, 2, 0) + IIf((GetAsyncKeyState(VK_ALT) And &H8000) <> 0, 4, 0)
 
                 If MyFlag = flagValueForPTT Then
-                    ' Releasing the key turns the mic off only from mode 1 or 2.
+                    ' Releasing the key turns the mic off only from mode 1 or 2. The release is passed
+                    ' on like the press, so no program sees the key held down.
                     If frmMain.DefInstance.ListeningMode = 1 Or frmMain.DefInstance.ListeningMode = 2 Then frmMain.DefInstance.GoToMicOffMode()
 
-                    Return True
+                    Return False
                 End If
             End If
         End If

@@ -1,8 +1,6 @@
 ' Stand-in for a Microsoft SAPI 5.1 recognition result (ISpeechRecoResult and its phrase info,
 ' rule and alternates), which Linux lacks. It holds the words heard and the rule they matched
-' (ID 0 and no name for dictation). The stand-in has one hypothesis, so each alternate repeats it.
-
-Imports System.Linq
+' (ID 0 and no name for dictation). The stand-in has one hypothesis, so it returns one alternate.
 
 Friend NotInheritable Class SpRecoResult
     Implements ISpeechRecoResult
@@ -21,7 +19,8 @@ Friend NotInheritable Class SpRecoResult
 
     Public Function Alternates(RequestCount As Integer, Optional StartElement As Integer = 0, Optional Elements As Integer = -1) As ISpeechPhraseAlternates Implements ISpeechRecoResult.Alternates
         If RequestCount < 1 Then Throw New ArgumentOutOfRangeException(NameOf(RequestCount), RequestCount, "At least one alternate must be requested.")
-        Return New SpPhraseAlternates(Enumerable.Repeat(Of ISpeechPhraseAlternate)(New SpPhraseAlternate(info), RequestCount).ToArray())
+        ' A command grammar has one reading of what was heard: the phrase recognized.
+        Return New SpPhraseAlternates({New SpPhraseAlternate(info)})
     End Function
 End Class
 
@@ -74,6 +73,12 @@ Friend NotInheritable Class SpPhraseAlternates
     Default Public ReadOnly Property Item(Index As Integer) As ISpeechPhraseAlternate Implements ISpeechPhraseAlternates.Item
         Get
             Return items(Index)
+        End Get
+    End Property
+
+    Public ReadOnly Property Count As Integer Implements ISpeechPhraseAlternates.Count
+        Get
+            Return items.Length
         End Get
     End Property
 End Class

@@ -102,6 +102,7 @@ End Interface
 
 Public Interface ISpeechPhraseAlternates
     Default ReadOnly Property Item(Index As Integer) As ISpeechPhraseAlternate
+    ReadOnly Property Count As Integer
 End Interface
 
 Public Interface ISpeechPhraseAlternate

@@ -179,9 +179,11 @@ static void pump(void)
         pthread_mutex_unlock(&mu);
         int alt = GetAsyncKeyState(0x12) & 0x8000;  /* no pump: delivering is set */
         KBDLLHOOKSTRUCT k = { vk, MapVirtualKeyA(vk, 0), (up ? 0x80u : 0) | (alt ? 0x20u : 0), now_ms(), 0 };
-        proc(0 /* HC_ACTION */, down ? 0x100 : 0x101, &k);
+        int swallowed = (int)proc(0 /* HC_ACTION */, down ? 0x100 : 0x101, &k) != 0;
         pthread_mutex_lock(&mu);
-        held[vk] = down;  /* as on Windows, the key state changes after the hook has seen it */
+        /* As on Windows, the key state changes after the hook has seen the key, and only when
+         * the hook passed it on: a swallowed key reaches no program. */
+        if (!swallowed) held[vk] = down;
         delivering = 0;
         pthread_mutex_unlock(&mu);
     }

@@ -56,6 +56,12 @@ Public Class EditorTests
         StringAssert.Contains("say goodbye" & vbTab & "K" & vbTab & "say goodbye", File.ReadAllText(CommandFile))
 
         SelectNode("Global\say goodbye")
+        Main.optScopeSpecific.Checked = True
+        Main.txtActiveApp.Text = "iTunes"
+        Main.cmdUpdate.PerformClick()
+        CollectionAssert.AreEqual({"iTunes\say goodbye"}, Main.CommandList.Keys.Cast(Of String).Where(Function(Key) Key.EndsWith("\say goodbye")).ToArray())
+
+        SelectNode("iTunes\say goodbye")
         Main.cmdDelete.PerformClick()
         Pump(100)
         StringAssert.DoesNotContain("say goodbye", File.ReadAllText(CommandFile))
@@ -67,12 +73,13 @@ Public Class EditorTests
     <Test>
     Public Sub DeletingAnApplicationRemovesAllItsCommands()
         AnswerMessageBoxes(DialogResult.Yes)
-        Main.Unlock()
+        AddCommand("play ? jazz", "K", "j", Scope:="iTunes")
         SelectNode("iTunes")
         Main.cmdDelete.PerformClick()
         Pump(100)
         StringAssert.Contains("Are you sure you wish to delete all voice commands for iTunes?", MessageBoxes(0))
         StringAssert.DoesNotContain("next song", File.ReadAllText(CommandFile))
+        StringAssert.DoesNotContain("jazz", File.ReadAllText(CommandFile))
         Assert.AreEqual(1, Main.TreeView1.Nodes.Count)
     End Sub
 

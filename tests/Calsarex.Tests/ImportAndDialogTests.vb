@@ -110,6 +110,23 @@ Public Class ImportAndDialogTests
     End Sub
 
     <Test>
+    Public Sub CommandLineWithTooFewFieldsIsSkippedAndAMissingListIsReported()
+        Dim Data As String = Path.Combine(Documents, "www-short")
+        Directory.CreateDirectory(Path.Combine(Data, "www.voicevendor.example"))
+        Directory.CreateDirectory(Path.Combine(Data, "www.commandlists.example"))
+        File.WriteAllText(Path.Combine(Data, "www.voicevendor.example", "importsp.htm"), "<BEGIN LIST>Note Editor|noteeditor.htm<br>Gone|gone.htm<br><END LIST>")
+        File.WriteAllText(Path.Combine(Data, "www.commandlists.example", "noteeditor.htm"), "<BEGIN LIST>save the note|{CtrlDown}s{CtrlUp}|K|Saved<br>new note|{CtrlDown}n{CtrlUp}<br><END LIST>")
+        StartServer(Data)
+        Activate()
+        Main.TabControl1.SelectedTab = Main.TabImportPage
+        Main.cmdRetrieveList.PerformClick()
+        Main.lstImportApps.SelectedIndex = 0
+        Assert.AreEqual({"save the note"}, Items(Main.lstImported))
+        Main.lstImportApps.SelectedIndex = 1
+        StringAssert.Contains("say: Unable to get list of commands from e speaking website", Said.ToString())
+    End Sub
+
+    <Test>
     Public Sub UnreachableSiteIsReported()
         Activate()
         Main.TabControl1.SelectedTab = Main.TabImportPage

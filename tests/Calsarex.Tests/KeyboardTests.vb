@@ -9,6 +9,8 @@ Imports Calsarex
 <TestFixture>
 Public Class KeyboardTests
 
+    Private Declare Function GetAsyncKeyState Lib "user32" (ByVal vKey As Integer) As Integer
+
     <TearDown>
     Public Sub Close()
         StopProgram()
@@ -26,6 +28,7 @@ Public Class KeyboardTests
         Main.TabControl1.SelectedTab = Main.TabAboutPage
         PressKeys("up 145")
         Assert.IsTrue(Main.optMicrophoneOff.Checked)
+        Assert.AreEqual(0, GetAsyncKeyState(145) And &H8000, "The release is passed on, so the key is not held.")
         Main.RC.Hear("show commands")
         Assert.AreEqual("Microphone is turned off", Main.txtHeard.Text)
         Assert.AreSame(Main.TabAboutPage, Main.TabControl1.SelectedTab)

@@ -91,9 +91,14 @@ Public Class MouseAndDictationTests
         Main.RC.Hear("Hi")
         Main.RC.Hear("new line")
         Main.RC.Hear("select all")
+        Main.RC.Hear("End of document")
+        Main.RC.Hear("(a)")
         CollectionAssert.AreEqual({"key 16 down", "key 72 down", "key 72 up", "key 16 up", "key 73 down", "key 73 up",
                                    "key 13 down", "key 13 up",
-                                   "key 17 down", "key 65 down", "key 65 up", "key 17 up"}, Lines("key"))
+                                   "key 17 down", "key 65 down", "key 65 up", "key 17 up",
+                                   "key 17 down", "key 35 down", "key 35 up", "key 17 up",
+                                   "key 16 down", "key 57 down", "key 57 up", "key 16 up", "key 65 down", "key 65 up",
+                                   "key 16 down", "key 48 down", "key 48 up", "key 16 up"}, Lines("key"))
 
         Main.RC.Hear("show commands")
         Dim Shown As frmDictation = Application.OpenForms.OfType(Of frmDictation)().Single()

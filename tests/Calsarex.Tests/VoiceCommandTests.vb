@@ -52,6 +52,11 @@ Public Class VoiceCommandTests
         Cursor.Position = New Point(310, 310)
         Dim Sent = Win32Lines().Where(Function(Line) Line.StartsWith("send ""Untitled - Notepad""")).Distinct().ToArray()
         CollectionAssert.AreEqual({"send ""Untitled - Notepad"" 274 61488 0", "send ""Untitled - Notepad"" 274 61472 0", "send ""Untitled - Notepad"" 277 3 0", "send ""Untitled - Notepad"" 277 1 0"}, Sent)
+        ' A window that is not open is reported, and the command keeps its response.
+        AddCommand("go to the editor", "K", "{switch to editor}", SayThis:="Here is the editor")
+        Hear("go to the editor")
+        StringAssert.Contains("say: Sorry.  Unable to find window called editor.", Said.ToString())
+        Assert.AreEqual("Here is the editor", Main.CommandList("Global\go to the editor").GetSay)
     End Sub
 
     <Test>
@@ -122,6 +127,12 @@ Public Class VoiceCommandTests
         CollectionAssert.AreEqual({"key 17 down", "key 83 down", "key 83 up", "key 17 up"}, Win32Lines().Where(Function(Line) Line.StartsWith("key")).ToArray())
         Hear("quiet")
         Assert.AreEqual("[quiet] is inactivated", Main.txtHeard.Text)
+        ' A confirmed command keeps its own question for the next time.
+        AddCommand("close it", "K", "w", Status:="C", SayThis:="Close the window?")
+        Hear("close it")
+        Hear("affirmative")
+        Hear("close it")
+        Assert.AreEqual(2, Split(Said.ToString(), "say: Close the window?").Length - 1)
     End Sub
 
     <Test>
