@@ -57,6 +57,14 @@ Public Class VoiceCommandTests
         Hear("go to the editor")
         StringAssert.Contains("say: Sorry.  Unable to find window called editor.", Said.ToString())
         Assert.AreEqual("Here is the editor", Main.CommandList("Global\go to the editor").GetSay)
+        ' A "$" word of a command file takes any spoken word as the title to look for.
+        Main.CommandList.Add("Global\switch to $program", New CommandClass(90, "switch to $program", "K", "switch to $program", False, "", "{switch to $program}", False, 2, "A", "Global", "", False))
+        For Each Name As String In {"WriteCommandsToFile", "LoadDefaultCnCGrammar"}
+            GetType(frmMain).GetMethod(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main, Nothing)
+        Next
+        Hear("switch to notes")
+        Assert.AreEqual("switch to $program", Main.txtHeard.Text)
+        StringAssert.DoesNotContain("Unable to Execute macro", Said.ToString())
     End Sub
 
     <Test>
