@@ -34,6 +34,18 @@ Public Class ImportAndDialogTests
         Server.StandardOutput.ReadLine()
     End Sub
 
+    ''' <summary>Starts the web stand-in on the pages given as pairs of "host/path" and content, kept under Documents\Name; activates the program and opens its Import tab.</summary>
+    Private Sub ServeOnlyAndOpenImport(ByVal Name As String, ByVal ParamArray Pages() As String)
+        Dim Data As String = Path.Combine(Documents, Name)
+        For Page As Integer = 0 To Pages.Length - 1 Step 2
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(Data, Pages(Page))))
+            File.WriteAllText(Path.Combine(Data, Pages(Page)), Pages(Page + 1))
+        Next
+        StartServer(Data)
+        Activate()
+        Main.TabControl1.SelectedTab = Main.TabImportPage
+    End Sub
+
     ''' <summary>Activates the program, then starts it again: the activated edition keeps its Import and Dialogs tabs.</summary>
     Private Sub Activate()
         Main.Unlock()
@@ -95,13 +107,8 @@ Public Class ImportAndDialogTests
 
     <Test>
     Public Sub ListWithoutItsMarkersIsNotRead()
-        Dim Data As String = Path.Combine(Documents, "www")
-        Directory.CreateDirectory(Path.Combine(Data, "www.voicevendor.example"))
-        File.WriteAllText(Path.Combine(Data, "www.voicevendor.example", "importsp.htm"), "Note Editor|noteeditor.htm<br>")
-        File.WriteAllText(Path.Combine(Data, "www.voicevendor.example", "import_games.htm"), "<BEGIN LIST>Block Puzzle|blockpuzzle.htm<br>")
-        StartServer(Data)
-        Activate()
-        Main.TabControl1.SelectedTab = Main.TabImportPage
+        ServeOnlyAndOpenImport("www", "www.voicevendor.example/importsp.htm", "Note Editor|noteeditor.htm<br>",
+                               "www.voicevendor.example/import_games.htm", "<BEGIN LIST>Block Puzzle|blockpuzzle.htm<br>")
         Main.cmdRetrieveList.PerformClick()
         Main.cmdRetrieveGames.PerformClick()
         Assert.IsEmpty(Items(Main.lstImportApps))
@@ -111,14 +118,8 @@ Public Class ImportAndDialogTests
 
     <Test>
     Public Sub CommandLineWithTooFewFieldsIsSkippedAndAMissingListIsReported()
-        Dim Data As String = Path.Combine(Documents, "www-short")
-        Directory.CreateDirectory(Path.Combine(Data, "www.voicevendor.example"))
-        Directory.CreateDirectory(Path.Combine(Data, "www.commandlists.example"))
-        File.WriteAllText(Path.Combine(Data, "www.voicevendor.example", "importsp.htm"), "<BEGIN LIST>Note Editor|noteeditor.htm<br>Gone|gone.htm<br><END LIST>")
-        File.WriteAllText(Path.Combine(Data, "www.commandlists.example", "noteeditor.htm"), "<BEGIN LIST>save the note|{CtrlDown}s{CtrlUp}|K|Saved<br>new note|{CtrlDown}n{CtrlUp}<br><END LIST>")
-        StartServer(Data)
-        Activate()
-        Main.TabControl1.SelectedTab = Main.TabImportPage
+        ServeOnlyAndOpenImport("www-short", "www.voicevendor.example/importsp.htm", "<BEGIN LIST>Note Editor|noteeditor.htm<br>Gone|gone.htm<br><END LIST>",
+                               "www.commandlists.example/noteeditor.htm", "<BEGIN LIST>save the note|{CtrlDown}s{CtrlUp}|K|Saved<br>new note|{CtrlDown}n{CtrlUp}<br><END LIST>")
         Main.cmdRetrieveList.PerformClick()
         Main.lstImportApps.SelectedIndex = 0
         Assert.AreEqual({"save the note"}, Items(Main.lstImported))
