@@ -2,24 +2,23 @@ Imports System.ComponentModel
 Imports System.Reflection
 Imports System.Xml
 Imports Calsarex
-Imports Key = System.Windows.Forms.Keys
 
 ''' <summary>
-''' Jobs 16b, 17 and 24-28: record navigation, print, activation, startup tips, the scope log,
-''' links and voice training, and Exit.
+''' Record navigation, print, activation, startup tips, the scope log, links and voice training,
+''' and Exit.
 ''' </summary>
 ''' <remarks>
 ''' Mono 6.8 finds xdg-open for a document or URL but never starts it, so here Process.Start of
-''' one throws Win32Exception (README, "Known limits"). The tests of the jobs that open one assert
-''' that their click reaches Process.Start that way.
+''' one throws Win32Exception (README, "Known limits"). The tests of the buttons and links that open
+''' one assert that their click reaches Process.Start that way.
 ''' </remarks>
 <TestFixture>
 Public Class EditorExtrasTests
     Inherits ProgramTests
 
     ''' <summary>Raises a key event (OnKeyDown, OnKeyUp) of a control, as a key pressed there does.</summary>
-    Private Sub KeyEvent(ByVal Target As Control, ByVal Name As String, ByVal ParamArray Pressed() As Key)
-        For Each Data As Key In Pressed
+    Private Sub KeyEvent(ByVal Target As Control, ByVal Name As String, ByVal ParamArray Pressed() As Keys)
+        For Each Data As Keys In Pressed
             GetType(Control).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Target, {New KeyEventArgs(Data)})
         Next
     End Sub
@@ -43,9 +42,9 @@ Public Class EditorExtrasTests
     Public Sub RecordedNavigationKeysAreWrittenAsKeyStringsAndSentBackWhenHeard()
         Main.TabControl1.SelectedTab = Main.TabEditPage
         Main.chkRecordNavigation.Checked = True
-        KeyEvent(Main.EventTextField, "OnKeyDown", Key.ControlKey Or Key.Control, Key.S Or Key.Control)
-        KeyEvent(Main.EventTextField, "OnKeyUp", Key.S Or Key.Control, Key.ControlKey)
-        KeyEvent(Main.EventTextField, "OnKeyDown", Key.Tab, Key.Up, Key.F5)
+        KeyEvent(Main.EventTextField, "OnKeyDown", Keys.ControlKey Or Keys.Control, Keys.S Or Keys.Control)
+        KeyEvent(Main.EventTextField, "OnKeyUp", Keys.S Or Keys.Control, Keys.ControlKey)
+        KeyEvent(Main.EventTextField, "OnKeyDown", Keys.Tab, Keys.Up, Keys.F5)
         Assert.AreEqual("{CtrlDown}s{CtrlUp}{Tab}{Up}{F5}", Main.EventTextField.Text)
 
         AddCommand("save and refresh", "K", Main.EventTextField.Text)
@@ -72,7 +71,7 @@ Public Class EditorExtrasTests
         Dim Activation As frmReleaseCode = Application.OpenForms.OfType(Of frmReleaseCode)().Single()
         Activation.txtSegment1.Text = "XXXX"
         Activation.txtSegment2.Text = "XXXX"
-        KeyEvent(Activation.txtSegment2, "OnKeyUp", Key.X)
+        KeyEvent(Activation.txtSegment2, "OnKeyUp", Keys.X)
         Assert.AreEqual({"You have not entered a correct activation code."}, MessageBoxes.ToArray())
         Assert.IsFalse(Activation.cmdContinue.Enabled)
         Assert.IsFalse(Member(Main, "StandardEditionEnabled"))

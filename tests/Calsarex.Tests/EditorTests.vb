@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports Calsarex
 
-''' <summary>Jobs 15, 16, 21 and 22: the Edit tab, options kept across a restart, built-in command sets.</summary>
+''' <summary>The Edit tab, options kept across a restart, built-in command sets.</summary>
 <TestFixture>
 Public Class EditorTests
     Inherits ProgramTests
@@ -17,7 +17,7 @@ Public Class EditorTests
         Next
     End Sub
 
-    Private Function Keys() As String()
+    Private Function KeyLines() As String()
         Return Win32Lines().Where(Function(Line) Line.StartsWith("key")).ToArray()
     End Function
 
@@ -37,14 +37,14 @@ Public Class EditorTests
         AddCommand("say hello there", "K", "hi")
         StringAssert.Contains("say hello there", File.ReadAllText(CommandFile))
         Hear("say hello there")
-        CollectionAssert.AreEqual({"key 72 down", "key 72 up", "key 73 down", "key 73 up"}, Keys())
+        CollectionAssert.AreEqual({"key 72 down", "key 72 up", "key 73 down", "key 73 up"}, KeyLines())
 
         SelectNode("Global\say hello there")
         Main.EventTextField.Text = "yo"
         Main.cmdUpdate.PerformClick()
         File.WriteAllText(Win32Log, "")
         Hear("say hello there")
-        CollectionAssert.AreEqual({"key 89 down", "key 89 up", "key 79 down", "key 79 up"}, Keys())
+        CollectionAssert.AreEqual({"key 89 down", "key 89 up", "key 79 down", "key 79 up"}, KeyLines())
         StringAssert.Contains("say hello there" & vbTab & "K" & vbTab & "say hello there", File.ReadAllText(CommandFile))
 
         SelectNode("Global\say hello there")
@@ -52,7 +52,7 @@ Public Class EditorTests
         Main.cmdUpdate.PerformClick()
         File.WriteAllText(Win32Log, "")
         Hear("say goodbye")
-        CollectionAssert.AreEqual({"key 89 down", "key 89 up", "key 79 down", "key 79 up"}, Keys())
+        CollectionAssert.AreEqual({"key 89 down", "key 89 up", "key 79 down", "key 79 up"}, KeyLines())
         StringAssert.Contains("say goodbye" & vbTab & "K" & vbTab & "say goodbye", File.ReadAllText(CommandFile))
 
         SelectNode("Global\say goodbye")
@@ -67,7 +67,7 @@ Public Class EditorTests
         StringAssert.DoesNotContain("say goodbye", File.ReadAllText(CommandFile))
         File.WriteAllText(Win32Log, "")
         Hear("say goodbye")
-        Assert.IsEmpty(Keys())
+        Assert.IsEmpty(KeyLines())
     End Sub
 
     <Test>
@@ -104,7 +104,6 @@ Public Class EditorTests
     <Test>
     Public Sub PhraseOfAnotherScopeSharesItsIdAndTheFileReadsBackTheSame()
         AddCommand("next song", "K", "n")
-        Dim CommandIDs As Hashtable = Main.CommandIDs
         Dim Before As New Hashtable(Main.CommandList)
         Assert.AreEqual(Main.CommandList("iTunes\next song").GetID, Main.CommandList("Global\next song").GetID)
         GetType(frmMain).GetMethod("ReadTheXMLFile", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, {CommandFile})
@@ -116,7 +115,7 @@ Public Class EditorTests
         SetDesktop("foreground Untitled - Notepad")
         Pump(50)
         Hear("next song")
-        CollectionAssert.AreEqual({"key 78 down", "key 78 up"}, Keys())
+        CollectionAssert.AreEqual({"key 78 down", "key 78 up"}, KeyLines())
     End Sub
 
     <Test>

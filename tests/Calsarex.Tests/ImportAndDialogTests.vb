@@ -1,7 +1,7 @@
 Imports System.Net
 Imports Calsarex
 
-''' <summary>Jobs 18-20: commands imported from the web stand-in, dialog buttons and iTunes playlists as commands.</summary>
+''' <summary>Commands imported from the web stand-in, dialog buttons and iTunes playlists as commands.</summary>
 <TestFixture>
 Public Class ImportAndDialogTests
     Inherits ProgramTests

@@ -3,7 +3,7 @@ Imports System.Reflection
 Imports Calsarex
 
 ''' <summary>
-''' Job 12: the keyboard hook decides when the program listens. This edition starts with
+''' The keyboard hook decides when the program listens. This edition starts with
 ''' push-to-talk on Scroll Lock (145); Options choose a new key through frmPressKey.
 ''' </summary>
 <TestFixture>

@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports Calsarex
 
 ''' <summary>
-''' Jobs 7, 8, 13 and 14: mouse commands, the phonetic alphabet, dictation and reading text aloud,
+''' Mouse commands, the phonetic alphabet, dictation and reading text aloud,
 ''' each heard through RC_Recognition with the microphone on. This edition's default commands hold
 ''' no click, dictation or reading phrase, so those are user-made on the Edit tab (behind
 ''' activation).

@@ -15,7 +15,7 @@ Public Module TestProgram
     Public ReadOnly CommandFile As String = Path.Combine(Documents, "Calsarex Commands.xml")
     Public ReadOnly Win32Log As String = Path.Combine(Documents, "win32.log")
     Public ReadOnly Desktop As String = Path.Combine(Documents, "desktop.txt")
-    Public ReadOnly Keys As String = Path.Combine(Documents, "keys.txt")
+    Public ReadOnly KeysFile As String = Path.Combine(Documents, "keys.txt")
     Public Said As StringWriter
 
     Public MessageBoxes As New List(Of String)
@@ -27,9 +27,9 @@ Public Module TestProgram
         Environment.CurrentDirectory = Folder
         Environment.SetEnvironmentVariable("WIN32_STUB_LOG", Win32Log)
         Environment.SetEnvironmentVariable("WIN32_STUB_DESKTOP", Desktop)
-        Environment.SetEnvironmentVariable("WIN32_STUB_KEYS", Keys)
+        Environment.SetEnvironmentVariable("WIN32_STUB_KEYS", KeysFile)
         File.WriteAllText(Win32Log, "")
-        File.WriteAllText(Keys, "")
+        File.WriteAllText(KeysFile, "")
         SetDesktop("foreground ")
         If Fresh Then
             File.Delete(CommandFile)
@@ -97,7 +97,7 @@ Public Module TestProgram
         Main.cmdNew.PerformClick()
         Main.txtPhrase.Text = Phrase
         ' The phrase is typed: its last key's KeyUp enables Add.
-        GetType(frmMain).GetMethod("txtPhrase_KeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, {Main.txtPhrase, New KeyEventArgs(System.Windows.Forms.Keys.A)})
+        GetType(frmMain).GetMethod("txtPhrase_KeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main, {Main.txtPhrase, New KeyEventArgs(Keys.A)})
         CType(Main.Controls.Find("optCType" & Type, True)(0), RadioButton).Checked = True
         If Scope <> "" Then
             Main.optScopeSpecific.Checked = True
@@ -121,7 +121,7 @@ Public Module TestProgram
 
     ''' <summary>Presses keys through the stand-in ("down 145", "up 145"), then lets the timer deliver them.</summary>
     Public Sub PressKeys(ByVal ParamArray Lines() As String)
-        File.AppendAllLines(Keys, Lines)
+        File.AppendAllLines(KeysFile, Lines)
         Pump(100)
     End Sub
 

@@ -1,6 +1,6 @@
 Imports Calsarex
 
-''' <summary>Jobs 2-6 and 9-11: each kind of voice command runs its action through RC_Recognition.</summary>
+''' <summary>Each kind of voice command runs its action through RC_Recognition.</summary>
 <TestFixture>
 Public Class VoiceCommandTests
     Inherits ProgramTests
