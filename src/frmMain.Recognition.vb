@@ -18,9 +18,7 @@ Partial Public Class frmMain
         Dim HeardWord As String
         Dim SayNothing As Boolean = False
         Dim NodeIndex, CountOfTreeViewNodes As Integer
-        Dim FilesInScope() As String
-        Const SB_PAGEDOWN As Integer = 3
-        Const SB_PAGEUP As Integer = 2
+        Dim ProgramLines() As String
         Dim PurgedRuleId As Long
         ' Until activation, every recognition only brings up the activation form.
         If ForceActivateMessage Then
@@ -74,7 +72,7 @@ Partial Public Class frmMain
             End If
         End If
         ' Standby and dictation handling. This branch always exits at the end unless a
-        ' dictation-mode voice command jumps to HEREERE.
+        ' dictation-mode voice command jumps to HandleCommand.
         If ApplicationState = False Then
             HeardWord = LCase(Result.PhraseInfo.GetText)
             'going into standby mode.
@@ -177,10 +175,10 @@ Partial Public Class frmMain
                             End While
                         End If
                         If CommandList.Contains(FullKey) Then
-                            ' Jumps straight to HEREERE with CommandName already set. This skips
+                            ' Jumps straight to HandleCommand with CommandName already set. This skips
                             ' the purge window and the microphone-off check below, but the
                             ' attention check still applies.
-                            GoTo HEREERE
+                            GoTo HandleCommand
                         End If
                     End If
                     ' Text that matched no dictation phrase or macro is typed as spoken: each
@@ -218,7 +216,7 @@ Partial Public Class frmMain
                 CommandName = CommandNames(Result.PhraseInfo.Rule.Id)
             End If
         End If
-HEREERE:
+HandleCommand:
         ' 4/2012 - MUST VERIFY THAT SOMETHING NEEDS TO BE NEEDED BEFORE YOU START RESPONDING..
         If AttentionMode = 3 Then 'Only Respond After Attention Given
             If LCase(CommandName) = LCase(txtAttentionCommand.Text) Then
@@ -389,13 +387,11 @@ HEREERE:
                                 ' the cleaned application name. If none matches, NodeIndex ends
                                 ' equal to the count and the check below skips selection.
                                 For NodeIndex = 0 To CountOfTreeViewNodes - 1
-                                    If Mid(Trim(TreeView1.Nodes(NodeIndex).Text.ToString), 1, Len(Trim(CleanUpCRLF(ApplicationName)))).Equals(Trim(CleanUpCRLF(ApplicationName))) Then Exit For
+                                    If Mid(Trim(TreeView1.Nodes(NodeIndex).Text), 1, Len(Trim(CleanUpCRLF(ApplicationName)))).Equals(Trim(CleanUpCRLF(ApplicationName))) Then Exit For
                                 Next NodeIndex
                                 If NodeIndex >= 0 And NodeIndex < CountOfTreeViewNodes Then
                                     TreeView1.CollapseAll()
-                                    Dim CurrentNode As TreeNode = TreeView1.Nodes(NodeIndex)
-
-                                    TreeView1.SelectedNode = CurrentNode
+                                    TreeView1.SelectedNode = TreeView1.Nodes(NodeIndex)
                                     'Expand the current node.
                                     TreeView1.SelectedNode.Expand()
                                     TreeView1.SelectedNode.EnsureVisible()
@@ -514,9 +510,9 @@ MOUSEEVENT:
 
             Case "K"
                 ' This handler stays active for the rest of the procedure once a "K" command
-                ' reaches it. Later runtime errors then jump to L5. Commands of other types never
+                ' reaches it. Later runtime errors then jump to KeyMacroError. Commands of other types never
                 ' set it.
-                On Error GoTo L5
+                On Error GoTo KeyMacroError
                 CurrentCommand = CommandVCD.GetKeys
                 ' Mouse macros stored as keystroke commands are handled by the mouse code above.
                 If InStr(CurrentCommand, "{Mouse") = 1 Then GoTo MOUSEEVENT
@@ -566,16 +562,16 @@ MOUSEEVENT:
                             ForegroundWindowHandleP = Win32API.GetForegroundWindow()
                             Dim mProcess As New Process
                             Dim mProcesses() As Process
-                            Dim NeverFoundCurrentWindowYet As Boolean
+                            Dim FoundCurrentWindow As Boolean
 
                             mProcesses = Process.GetProcesses
                             'Loop through the process collection.
-                            NeverFoundCurrentWindowYet = False
+                            FoundCurrentWindow = False
                             ' "Next" means the next process with a main window after the foreground
                             ' window's owner in Process.GetProcesses order, not Z-order. If none
                             ' follows it, nothing switches.
                             For Each mProcess In mProcesses
-                                If NeverFoundCurrentWindowYet And Not mProcess.MainWindowHandle.Equals(IntPtr.Zero) Then
+                                If FoundCurrentWindow And Not mProcess.MainWindowHandle.Equals(IntPtr.Zero) Then
                                     Win32API.ShowWindow(mProcess.MainWindowHandle, ShowWindows.SW_SHOWNORMAL)
                                     Win32API.SetForegroundWindow(mProcess.MainWindowHandle)
                                     Win32API.BringWindowToTop(mProcess.MainWindowHandle)
@@ -583,7 +579,7 @@ MOUSEEVENT:
                                 End If
                                 'If current window found - the win the next window will be seen as found
                                 If ForegroundWindowHandleP.Equals(mProcess.MainWindowHandle) Then
-                                    NeverFoundCurrentWindowYet = True
+                                    FoundCurrentWindow = True
                                 End If
                             Next
                         Case Is = "{prevwindow}"
@@ -591,10 +587,10 @@ MOUSEEVENT:
 
                             ForegroundWindowHandleP = Win32API.GetForegroundWindow()
                             Dim mProcess As New Process
-                            Dim PrevPrevWindowHandle As IntPtr
+                            Dim PreviousWindowHandle As IntPtr
                             Dim mProcesses() As Process
                             Dim WindowCountForPrev As Integer
-                            PrevPrevWindowHandle = Nothing
+                            PreviousWindowHandle = Nothing
                             mProcesses = Process.GetProcesses
                             WindowCountForPrev = 0
                             ' Remembers the main window handle of the previous process with a
@@ -603,15 +599,15 @@ MOUSEEVENT:
                             For Each mProcess In mProcesses
                                 If ForegroundWindowHandleP.Equals(mProcess.MainWindowHandle) Then
                                     If WindowCountForPrev > 0 Then
-                                        Win32API.ShowWindow(PrevPrevWindowHandle, ShowWindows.SW_SHOWNORMAL)
-                                        Win32API.SetForegroundWindow(PrevPrevWindowHandle)
-                                        Win32API.BringWindowToTop(PrevPrevWindowHandle)
+                                        Win32API.ShowWindow(PreviousWindowHandle, ShowWindows.SW_SHOWNORMAL)
+                                        Win32API.SetForegroundWindow(PreviousWindowHandle)
+                                        Win32API.BringWindowToTop(PreviousWindowHandle)
                                         Exit For
                                     End If
                                 End If
                                 If Not mProcess.MainWindowHandle.Equals(IntPtr.Zero) Then
                                     WindowCountForPrev = WindowCountForPrev + 1
-                                    PrevPrevWindowHandle = mProcess.MainWindowHandle
+                                    PreviousWindowHandle = mProcess.MainWindowHandle
                                 End If
                             Next
                         Case Is = "{closewindow}"
@@ -643,21 +639,21 @@ MOUSEEVENT:
                             Dim WindowTitleSearchString As String = ""
                             mProcesses = Process.GetProcesses
                             ' 9/9/2012 - if we are in switch to xxx mode,
-                            Dim CheckThis() As String
+                            Dim RuleNameWords() As String
 
-                            CheckThis = Split(CommandRuleName, " ")
+                            RuleNameWords = Split(CommandRuleName, " ")
                             'These values are defined in the dialog box.  Switch to edit
                             'will be defined as a switchto$ command.  
                             'this macro will allow you to switch to any open window 
                             Dim AllTheWords() As String
                             Dim SayingEntire, PossibleName As String
-                            Dim lll As Integer
+                            Dim WordIndex As Integer
                             ' The engine may return fewer than the three alternates asked for.
                             If Result.Alternates(3, 0, -1).Count > 2 Then SayingEntire = Result.Alternates(3, 0, -1).Item(2).PhraseInfo.GetText
                             AllTheWords = Split(Result.PhraseInfo.GetText, " ")
-                            For lll = 0 To CheckThis.Length - 1
-                                If Mid(CheckThis(lll), 1, 1) = "$" Then
-                                    PossibleName = AllTheWords(lll)
+                            For WordIndex = 0 To RuleNameWords.Length - 1
+                                If Mid(RuleNameWords(WordIndex), 1, 1) = "$" Then
+                                    PossibleName = AllTheWords(WordIndex)
                                     Exit For
                                 End If
                             Next
@@ -680,10 +676,10 @@ MOUSEEVENT:
                             Dim mProcesses() As Process
                             mProcesses = Process.GetProcesses
                             Dim FoundTheWindowIWantedToSwitchTo As Boolean = False
-                            Dim a_string() As String
+                            Dim CommandWords() As String
                             Dim KeepThisWindowTitle As String
-                            a_string = Split(LCase(CurrentCommand), " ")
-                            KeepThisWindowTitle = Replace(a_string(2), "}", "")
+                            CommandWords = Split(LCase(CurrentCommand), " ")
+                            KeepThisWindowTitle = Replace(CommandWords(2), "}", "")
                             For Each mProcess In mProcesses
                                 If InStr(LCase(mProcess.MainWindowTitle), LCase(KeepThisWindowTitle)) > 0 Then
                                     Win32API.ForceForegroundWindow(mProcess.MainWindowHandle)
@@ -749,10 +745,10 @@ MOUSEEVENT:
                             Voice.Resume()
                         Case Is = "{read faster}"
                             ' SAPI voice rates run from -10 to 10, so one step is clamped at each
-                            ' end. The "* 1" forces a numeric value.
-                            Voice.Rate() = Math.Min((Voice.Rate * 1) + 1, 10)
+                            ' end.
+                            Voice.Rate = Math.Min(Voice.Rate + 1, 10)
                         Case Is = "{read slower}"
-                            Voice.Rate() = Math.Max((Voice.Rate * 1) - 1, -10)
+                            Voice.Rate = Math.Max(Voice.Rate - 1, -10)
                         Case Is = "{skip ahead}"
                             ' Skips five sentences forward, or five back below.
                             Voice.Skip("Sentence", 5)
@@ -807,8 +803,8 @@ MOUSEEVENT:
             Case "C"
                 'Run a program or open an URL
                 ' take the keys and split it into rows.
-                FilesInScope = Split(CommandVCD.GetKeys, "{Enter}")
-                For Each commandprogram As String In FilesInScope
+                ProgramLines = Split(CommandVCD.GetKeys, "{Enter}")
+                For Each commandprogram As String In ProgramLines
                     ' Quoted form: the text inside the first pair of quotes is the file, and the
                     ' rest is the command line. Example: "C:\x.exe" -a gives file C:\x.exe and
                     ' arguments " -a".
@@ -926,7 +922,7 @@ MOUSEEVENT:
         RecoResult = Result
         Exit Sub
 ' Reached only through the error handler set for "K" commands.
-L5:
+KeyMacroError:
         Voice.Speak("Unable to Execute macro: " & CommandName & ".  Incorrect syntax.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
         Exit Sub
     End Sub
