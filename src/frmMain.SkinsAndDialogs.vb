@@ -37,23 +37,23 @@ Partial Public Class frmMain
             Dim SmallBaseImage As String
             Dim SmallBaseImageSize As Point
 
-            Dim TitleBarLocation As Point
-            Dim TitleBarTextLocation As Point
-            Dim StartButtonSize As Point
-            Dim StartButtonLocation As Point
-            Dim TaskbarLocation As Point
-            Dim SystemTrayLocation As Point
-            Dim ExitButtonImage As String
+            Dim StatusBarOffset As Point
+            Dim StatusBarSize As Point
+            Dim MicOnOffset As Point
+            Dim MicOffOffset As Point
+            Dim AudioMeterOffset As Point
+            Dim AudioMeterSize As Point
+            Dim ExitOverImage As String
             Dim ExitButtonLocation As Point
-            Dim ExitButtonSize As Point
-            Dim MenuButtonImage As String
+            Dim TabsOffset As Point
+            Dim ExitImage As String
             Dim MenuButtonLocation As Point
-            Dim StatusBarImage As String
+            Dim AuthorName As String
             Dim TransparentColor As String
 
-            Dim BgColor2 As String
-            Dim LinkColor As String
-            Dim ItemName As String
+            Dim MenuOverImage As String
+            Dim MenuDownImage As String
+            Dim MenuImage As String
             Dim SkinN As String
             Dim cn As Integer
 
@@ -74,41 +74,41 @@ Partial Public Class frmMain
 
                 ' The text is converted to Integer implicitly, so a non-numeric value raises an
                 ' error and jumps to LoadError like every other failure in this block.
-                TitleBarLocation.Y = node.ChildNodes.Item(cn).InnerText
+                StatusBarOffset.Y = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
-                TitleBarLocation.X = node.ChildNodes.Item(cn).InnerText
-                cn = cn + 1
-
-                TitleBarTextLocation.Y = node.ChildNodes.Item(cn).InnerText
-                cn = cn + 1
-                TitleBarTextLocation.X = node.ChildNodes.Item(cn).InnerText
+                StatusBarOffset.X = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
 
-                StartButtonSize.Y = node.ChildNodes.Item(cn).InnerText
+                StatusBarSize.Y = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
-                StartButtonSize.X = node.ChildNodes.Item(cn).InnerText
-                cn = cn + 1
-
-                StartButtonLocation.Y = node.ChildNodes.Item(cn).InnerText
-                cn = cn + 1
-                StartButtonLocation.X = node.ChildNodes.Item(cn).InnerText
+                StatusBarSize.X = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
 
-                TaskbarLocation.Y = node.ChildNodes.Item(cn).InnerText
+                MicOnOffset.Y = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
-                TaskbarLocation.X = node.ChildNodes.Item(cn).InnerText
-                cn = cn + 1
-
-                SystemTrayLocation.Y = node.ChildNodes.Item(cn).InnerText
-                cn = cn + 1
-                SystemTrayLocation.X = node.ChildNodes.Item(cn).InnerText
+                MicOnOffset.X = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
 
-                ItemName = node.ChildNodes.Item(cn).InnerText
+                MicOffOffset.Y = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
-                LinkColor = node.ChildNodes.Item(cn).InnerText
+                MicOffOffset.X = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
-                BgColor2 = node.ChildNodes.Item(cn).InnerText
+
+                AudioMeterOffset.Y = node.ChildNodes.Item(cn).InnerText
+                cn = cn + 1
+                AudioMeterOffset.X = node.ChildNodes.Item(cn).InnerText
+                cn = cn + 1
+
+                AudioMeterSize.Y = node.ChildNodes.Item(cn).InnerText
+                cn = cn + 1
+                AudioMeterSize.X = node.ChildNodes.Item(cn).InnerText
+                cn = cn + 1
+
+                MenuImage = node.ChildNodes.Item(cn).InnerText
+                cn = cn + 1
+                MenuDownImage = node.ChildNodes.Item(cn).InnerText
+                cn = cn + 1
+                MenuOverImage = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
 
                 MenuButtonLocation.Y = node.ChildNodes.Item(cn).InnerText
@@ -116,10 +116,10 @@ Partial Public Class frmMain
                 MenuButtonLocation.X = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
 
-                MenuButtonImage = node.ChildNodes.Item(cn).InnerText
+                ExitImage = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
 
-                ExitButtonImage = node.ChildNodes.Item(cn).InnerText
+                ExitOverImage = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
 
                 ExitButtonLocation.Y = node.ChildNodes.Item(cn).InnerText
@@ -127,15 +127,15 @@ Partial Public Class frmMain
                 ExitButtonLocation.X = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
 
-                ExitButtonSize.Y = node.ChildNodes.Item(cn).InnerText
+                TabsOffset.Y = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
-                ExitButtonSize.X = node.ChildNodes.Item(cn).InnerText
+                TabsOffset.X = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
 
                 TransparentColor = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
 
-                StatusBarImage = node.ChildNodes.Item(cn).InnerText
+                AuthorName = node.ChildNodes.Item(cn).InnerText
                 cn = cn + 1
 
             Next
@@ -143,12 +143,12 @@ Partial Public Class frmMain
             ' below, after the region scans.
             ApplicationSkin = New Skins(SkinDirectory, SkinN, baseImage, BaseImageSize, _
                                        SmallBaseImage, SmallBaseImageSize, _
-                                       TitleBarLocation, TitleBarTextLocation, StartButtonSize, _
-                                       StartButtonLocation, TaskbarLocation, SystemTrayLocation, _
-                                       ItemName, LinkColor, BgColor2, _
-                                       MenuButtonLocation, MenuButtonImage, ExitButtonImage, _
-                                       ExitButtonLocation, ExitButtonSize, _
-                                       StatusBarImage)
+                                       StatusBarOffset, StatusBarSize, MicOnOffset, _
+                                       MicOffOffset, AudioMeterOffset, AudioMeterSize, _
+                                       MenuImage, MenuDownImage, MenuOverImage, _
+                                       MenuButtonLocation, ExitImage, ExitOverImage, _
+                                       ExitButtonLocation, TabsOffset, _
+                                       AuthorName)
 
             LoadSkin = True
 
@@ -158,19 +158,19 @@ Partial Public Class frmMain
 
             Dim clrTransparent As Color = Color.Transparent
             Dim tstVal3 As Boolean
-            Dim TRCA As String()
+            Dim TransparentRgb As String()
 
             tstVal3 = clrTransparent.Equals(Color.White)
             ' TransparentColor is expected as "R,G,B", for example "255,0,255". Fewer than three
-            ' parts makes the TRCA index fail and go to LoadError, and Val turns a non-numeric
+            ' parts makes the TransparentRgb index fail and go to LoadError, and Val turns a non-numeric
             ' part into 0.
-            TRCA = Split(TransparentColor, ",")
+            TransparentRgb = Split(TransparentColor, ",")
 
             'This draws the region of the form based on the skin small image to be used
             'when not in full window mode. The regions of a skin loaded before are deleted first.
             Win32API.DeleteObject(SmallRegion)
             Win32API.DeleteObject(BigRegion)
-            SmallRegion = SkinForm(Me, New Bitmap(ApplicationSkin.GetSmallBaseImage), Color.FromArgb(Val(TRCA(0)), Val(TRCA(1)), Val(TRCA(2))))
+            SmallRegion = SkinForm(Me, New Bitmap(ApplicationSkin.GetSmallBaseImage), Color.FromArgb(Val(TransparentRgb(0)), Val(TransparentRgb(1)), Val(TransparentRgb(2))))
             ' SkinFormSize holds the result of the SkinForm call just before, so this must stay
             ' right after it; the next SkinForm call overwrites it.
             ApplicationSkin.SetSmallBaseImageSize(SkinFormSize.X, SkinFormSize.Y)
@@ -200,7 +200,7 @@ Partial Public Class frmMain
 
             'This draws the region of the form based on the skin image to be used
             'when in full window mode.
-            BigRegion = SkinForm(Me, EditedImage.GetThumbnailImage(EditedImage.Width, EditedImage.Height, Nothing, Nothing), Color.FromArgb(Val(TRCA(0)), Val(TRCA(1)), Val(TRCA(2))))
+            BigRegion = SkinForm(Me, EditedImage.GetThumbnailImage(EditedImage.Width, EditedImage.Height, Nothing, Nothing), Color.FromArgb(Val(TransparentRgb(0)), Val(TransparentRgb(1)), Val(TransparentRgb(2))))
             GraphicMeta.Dispose()
             EditedImage.Dispose()
             OriginalImage.Dispose()
@@ -249,8 +249,7 @@ Partial Public Class frmMain
             btnExit.Image = Image.FromFile(ApplicationSkin.GetExitImage)
             btnExit.Width = btnExit.Image.Width
             btnExit.Height = btnExit.Image.Height
-            ' The location comes from Files.xml, but the size is taken from the image, so
-            ' ExitButtonSize has no effect here.
+            ' The location comes from Files.xml; the size is taken from the image.
             btnExit.Location = ExitButtonLocation
 
             'Position btnMenu
@@ -302,7 +301,7 @@ ExitAddr:
         ' These are the fixed pixel positions of the plain layout, used whenever no skin is
         ' applied.
         Me.Height = TabControl1.Height + TabControl1.Top + 30
-        Me.Width = TabControl1.Width + WM_SHOWWINDOW
+        Me.Width = TabControl1.Width + 24
 
         'Position butExit
         btnExit.Visible = False
@@ -432,13 +431,12 @@ NoPreview:
     ''' Returns a 1-based VB Collection. Keys are Nothing, so duplicate handles are kept.
     ''' </summary>
     Public Function getAllChildWindows(ByVal hwnd As System.IntPtr) As Microsoft.VisualBasic.Collection
-        Dim cwHwnds As Microsoft.VisualBasic.Collection = Nothing
-        cwHwnds = New Microsoft.VisualBasic.Collection
+        Dim cwHwnds As New Microsoft.VisualBasic.Collection
         Dim h_Temp As IntPtr
 
-        h_Temp = GetWindow(hwnd, 0)
+        h_Temp = GetWindow(hwnd, GW_HWNDFIRST)
 
-        h_Temp = GetWindow(hwnd, 5)
+        h_Temp = GetWindow(hwnd, GW_CHILD)
 
         Do
             If h_Temp.ToInt32 <> hwnd.ToInt32 Then
@@ -446,11 +444,11 @@ NoPreview:
                 ' added once.
                 cwHwnds.Add(h_Temp, Nothing, Nothing)
 
-                h_Temp = GetWindow(h_Temp, 2)
+                h_Temp = GetWindow(h_Temp, GW_HWNDNEXT)
             End If
         Loop While h_Temp.ToInt32 <> 0
 
-        h_Temp = GetWindow(hwnd, 1)
+        h_Temp = GetWindow(hwnd, GW_HWNDLAST)
 
         ' This last lookup is appended even when it returns zero.
         cwHwnds.Add(h_Temp, Nothing, Nothing)
@@ -459,11 +457,9 @@ NoPreview:
     End Function
 
     Function BytesToString(ByVal buf() As Byte, ByVal nLen As Integer) As String
-        Dim s As String
         ' ASCIIEncoding turns bytes above 127 into "?". nLen must not exceed buf.Length, since
         ' decoding starts at index 0.
-        s = New System.Text.ASCIIEncoding().GetString(buf, 0, nLen)
-        BytesToString = s
+        BytesToString = New System.Text.ASCIIEncoding().GetString(buf, 0, nLen)
     End Function
 
     ''' <summary>
@@ -478,7 +474,6 @@ NoPreview:
         Dim szItemType As String
         Dim NodeCount As Integer
         Dim NodeNumber As Integer
-        Dim SelectedItem As String
         Dim comparedItem As String
 
 
@@ -514,8 +509,7 @@ NoPreview:
         ' Try to find the position of the appname node to place
         ' the cursor at the first item for the application
         For NodeNumber = 0 To NodeCount - 1 Step 1
-            SelectedItem = TreeView1.Nodes(NodeNumber).Text.ToString
-            comparedItem = Trim(SelectedItem)
+            comparedItem = Trim(TreeView1.Nodes(NodeNumber).Text)
 
             ' This is a prefix match: a node whose trimmed text begins with the app name matches,
             ' and an empty name matches the first node.
@@ -532,11 +526,8 @@ NoPreview:
         If NodeNumber >= 0 Then
 
             TreeView1.CollapseAll()
-            ' Get the sf node to go to.
-            Dim SelN As TreeNode = TreeView1.Nodes(NodeNumber)
-
             'Set the selected node
-            TreeView1.SelectedNode = SelN
+            TreeView1.SelectedNode = TreeView1.Nodes(NodeNumber)
             TreeView1.SelectedNode.Expand()
             TreeView1.SelectedNode.EnsureVisible()
 
@@ -573,11 +564,9 @@ NoPlace:
     End Function
 
     Private Sub DoThisButton(ByVal hwnd As IntPtr)
-        Dim lngMSG As Integer
-
         ' PostMessage only queues the message, so this returns without waiting for the target
         ' window to act on it.
-        lngMSG = PostMessage(hwnd, &HF5, 0&, 0&)
+        PostMessage(hwnd, BM_CLICK, 0&, 0&)
 
     End Sub
 
