@@ -16,12 +16,12 @@ Partial Public Class frmMain
     Private Sub DoWindowHandles(ByVal NumChildrenEnumerated As Integer, ByVal ShowAll As Boolean, ByVal ToExecute As Boolean, ByVal DialogItem As String)
         On Error GoTo DoWindowHandleERROR
         Dim i, j, k, l As Integer
-        Dim Z As Integer = 0
-        Dim A(10) As String
+        Dim ButtonCount As Integer = 0
+        Dim ButtonTexts(10) As String
         For i = 1 To 10
-            A(i) = ""
+            ButtonTexts(i) = ""
         Next
-        Z = 0
+        ButtonCount = 0
         If ToExecute Then
             'OK ready for running
 
@@ -45,13 +45,13 @@ Partial Public Class frmMain
             End If
 
 
-            If (InStr(LCase(clsName), "button") >= 1 And IsWindowVisible(handle2) Or ShowAll = True) And IIf(ToExecute, wText.ToString = DialogItem And wText.Length > 0, Mid(wText.ToString, 1, 1) >= "A") Then
+            If (InStr(LCase(clsName), "button") >= 1 And IsWindowVisible(handle2) Or ShowAll = True) And IIf(ToExecute, wText = DialogItem And wText.Length > 0, Mid(wText, 1, 1) >= "A") Then
 
                 If ToExecute = False Then
-                    Z = Z + 1
-                    A(Z) = wText
+                    ButtonCount = ButtonCount + 1
+                    ButtonTexts(ButtonCount) = wText
 
-                    ReDim Preserve A(Z + 5)
+                    ReDim Preserve ButtonTexts(ButtonCount + 5)
                     If chkReadDialogButtons.Checked Then
                         Voice.Speak(wText, SpeechLib.SpeechVoiceSpeakFlags.SVSFlagsAsync)
                     End If
@@ -59,9 +59,7 @@ Partial Public Class frmMain
                 End If
 
                 If ToExecute = True Then
-                    Dim handleFound As IntPtr
-                    handleFound = handle2
-                    DoThisButton(handleFound)
+                    DoThisButton(handle2)
                     Exit Sub
                 End If
             End If
@@ -77,14 +75,14 @@ Partial Public Class frmMain
                 xText = Win32API.GetTitlebarText(handle3)
                 xText = Trim(Replace(CleanUpPhrase(xText), "&", ""))
 
-                If (InStr(LCase(clsName), "button") >= 1 And IsWindowVisible(handle3) Or ShowAll = True) And IIf(ToExecute, xText.ToString = DialogItem And xText.Length > 0, Mid(xText.ToString, 1, 1) >= "A") Then
+                If (InStr(LCase(clsName), "button") >= 1 And IsWindowVisible(handle3) Or ShowAll = True) And IIf(ToExecute, xText = DialogItem And xText.Length > 0, Mid(xText, 1, 1) >= "A") Then
 
 
                     If ToExecute = False Then
-                        Z = Z + 1
-                        A(Z) = xText
+                        ButtonCount = ButtonCount + 1
+                        ButtonTexts(ButtonCount) = xText
 
-                        ReDim Preserve A(Z + 5)
+                        ReDim Preserve ButtonTexts(ButtonCount + 5)
                         If chkReadDialogButtons.Checked Then
                             Voice.Speak(xText, SpeechLib.SpeechVoiceSpeakFlags.SVSFlagsAsync)
                         End If
@@ -92,9 +90,7 @@ Partial Public Class frmMain
                     End If
 
                     If ToExecute = True Then
-                        Dim handleFound As IntPtr
-                        handleFound = handle3
-                        DoThisButton(handleFound)
+                        DoThisButton(handle3)
                         Exit Sub
                     End If
 
@@ -110,21 +106,19 @@ Partial Public Class frmMain
                     yText = Win32API.GetTitlebarText(handle4)
                     yText = Trim(Replace(CleanUpPhrase(yText), "&", ""))
 
-                    If (InStr(LCase(clsName), "button") >= 1 And IsWindowVisible(handle4) Or ShowAll = True) And IIf(ToExecute, yText.ToString = DialogItem And yText.Length > 0, Mid(yText.ToString, 1, 1) >= "A") Then
+                    If (InStr(LCase(clsName), "button") >= 1 And IsWindowVisible(handle4) Or ShowAll = True) And IIf(ToExecute, yText = DialogItem And yText.Length > 0, Mid(yText, 1, 1) >= "A") Then
 
 
                         If ToExecute = False Then
-                            Z = Z + 1
-                            A(Z) = yText
+                            ButtonCount = ButtonCount + 1
+                            ButtonTexts(ButtonCount) = yText
 
-                            ReDim Preserve A(Z + 5)
+                            ReDim Preserve ButtonTexts(ButtonCount + 5)
 
                         End If
 
                         If ToExecute = True Then
-                            Dim handleFound As IntPtr
-                            handleFound = handle4
-                            DoThisButton(handleFound)
+                            DoThisButton(handle4)
                             Exit Sub
                         End If
                     End If
@@ -139,21 +133,19 @@ Partial Public Class frmMain
                         zText = Win32API.GetTitlebarText(handle5)
                         zText = Trim(Replace(CleanUpPhrase(zText), "&", ""))
 
-                        If (InStr(LCase(clsName), "button") >= 1 And IsWindowVisible(handle5) Or ShowAll = True) And IIf(ToExecute, zText.ToString = DialogItem And zText.Length > 0, Mid(zText.ToString, 1, 1) >= "A") Then
+                        If (InStr(LCase(clsName), "button") >= 1 And IsWindowVisible(handle5) Or ShowAll = True) And IIf(ToExecute, zText = DialogItem And zText.Length > 0, Mid(zText, 1, 1) >= "A") Then
 
 
                             If ToExecute = False Then
-                                Z = Z + 1
-                                A(Z) = zText
+                                ButtonCount = ButtonCount + 1
+                                ButtonTexts(ButtonCount) = zText
 
-                                ReDim Preserve A(Z + 5)
+                                ReDim Preserve ButtonTexts(ButtonCount + 5)
 
                             End If
 
                             If ToExecute = True Then
-                                Dim handleFound As IntPtr
-                                handleFound = handle5
-                                DoThisButton(handleFound)
+                                DoThisButton(handle5)
                                 Exit Sub
                             End If
 
@@ -165,12 +157,12 @@ Partial Public Class frmMain
 
 
         Next
-        If Z > 0 Then
+        If ButtonCount > 0 Then
             lstDialogItems.Items.Clear()
 
 
-            For i = 1 To Z
-                lstDialogItems.Items.Add(A(i))
+            For i = 1 To ButtonCount
+                lstDialogItems.Items.Add(ButtonTexts(i))
 
             Next
             If InStr(txtActiveApp.Text, ApplicationShortName) = 0 Then
@@ -247,7 +239,7 @@ ImportError:
 
         If lstImportApps.SelectedIndex < 0 Then Exit Sub
         Dim Dataname As String = lstImportApps.Items(lstImportApps.SelectedIndex)
-        Dim XMLFileURL As String = "http://www.commandlists.example/" & ImportList(Dataname)
+        Dim CommandListURL As String = "http://www.commandlists.example/" & ImportList(Dataname)
 
         Dim httpRequest As System.Net.HttpWebRequest
         Dim httpResponse As System.Net.HttpWebResponse
@@ -257,11 +249,11 @@ ImportError:
 
         Dim ProgramInfo() As String
 
-        Dim LogicScreen, LogicApp, LogicOther As String
+        Dim ScopePart, DirectXPart, AppNamePart As String
 
         Dim httpStreamReader As System.IO.StreamReader
 
-        httpRequest = System.Net.HttpWebRequest.Create(XMLFileURL)
+        httpRequest = System.Net.HttpWebRequest.Create(CommandListURL)
         On Error GoTo ImportListError
         httpRequest.Method = "GET"
         httpResponse = httpRequest.GetResponse()
@@ -282,22 +274,22 @@ ImportError:
                     ProgramInfo = Split(Trim(ProgramName), "|")
                     If UBound(ProgramInfo) >= 3 Then
 
-                        LogicScreen = ""
-                        LogicApp = ""
-                        LogicOther = ""
+                        ScopePart = ""
+                        DirectXPart = ""
+                        AppNamePart = ""
                         If UBound(ProgramInfo) >= 4 Then
-                            LogicScreen = "|" & Trim(ProgramInfo(4))
+                            ScopePart = "|" & Trim(ProgramInfo(4))
                         End If
                         If UBound(ProgramInfo) >= 5 Then
-                            LogicApp = "|" & Trim(ProgramInfo(5))
+                            DirectXPart = "|" & Trim(ProgramInfo(5))
 
                         End If
                         If UBound(ProgramInfo) >= 6 Then
 
-                            LogicOther = "|" & Trim(ProgramInfo(6))
+                            AppNamePart = "|" & Trim(ProgramInfo(6))
                         End If
                         lstImported.Items.Add(Trim(ProgramInfo(0)))
-                        ImportListCommands.Add(Trim(ProgramInfo(0)), Trim(ProgramInfo(1)) & "|" & Trim(ProgramInfo(2)) & "|" & Trim(ProgramInfo(3) & LogicScreen & LogicApp & LogicOther))
+                        ImportListCommands.Add(Trim(ProgramInfo(0)), Trim(ProgramInfo(1)) & "|" & Trim(ProgramInfo(2)) & "|" & Trim(ProgramInfo(3) & ScopePart & DirectXPart & AppNamePart))
                     End If
                 End If
             Next ProgramName
@@ -312,36 +304,36 @@ ImportListError:
 
         On Error GoTo ImportError2
         Dim Dataname As String = lstImportApps.Items(lstImportApps.SelectedIndex)
-        Dim Commands As String = ""
+        Dim Phrase As String = ""
 
-        For Each Commands In ImportListCommands.Keys
+        For Each Phrase In ImportListCommands.Keys
             Dim ProgramInfo() As String
-            ProgramInfo = Split(ImportListCommands(Commands), "|")
-            If UBound(ProgramInfo) >= 1 And Len(Trim(Commands)) > 0 And (Len(Trim(ProgramInfo(0))) > 0 Or ProgramInfo(1) = "L") And Len(Commands) > 0 Then
-                Dim LogicThat As String = ""
-                Dim LogicScreen As Boolean = False
-                Dim LogicApp As String = ""
+            ProgramInfo = Split(ImportListCommands(Phrase), "|")
+            If UBound(ProgramInfo) >= 1 And Len(Trim(Phrase)) > 0 And (Len(Trim(ProgramInfo(0))) > 0 Or ProgramInfo(1) = "L") And Len(Phrase) > 0 Then
+                Dim ImportScope As String = ""
+                Dim ImportDirectX As Boolean = False
+                Dim ImportAppName As String = ""
                 If UBound(ProgramInfo) >= 3 Then
 
-                    If Len(ProgramInfo(3)) >= 1 Then LogicThat = Trim(ProgramInfo(3))
+                    If Len(ProgramInfo(3)) >= 1 Then ImportScope = Trim(ProgramInfo(3))
                     If UBound(ProgramInfo) >= 4 Then
 
-                        If Len(ProgramInfo(4)) >= 1 Then LogicScreen = ProgramInfo(4)
+                        If Len(ProgramInfo(4)) >= 1 Then ImportDirectX = ProgramInfo(4)
 
                         If UBound(ProgramInfo) >= 5 Then
-                            If Len(ProgramInfo(5)) >= 1 Then LogicApp = ProgramInfo(5)
+                            If Len(ProgramInfo(5)) >= 1 Then ImportAppName = ProgramInfo(5)
                         Else
-                            LogicApp = ""
+                            ImportAppName = ""
                         End If
                     Else
-                        LogicScreen = False
+                        ImportDirectX = False
                     End If
 
                 Else
-                    LogicThat = Dataname
+                    ImportScope = Dataname
                 End If
 
-                CheckAndAddToCommandList(LCase(CleanUpCRLF(Commands)), CleanUpCRLF(ProgramInfo(0)), CleanUpCRLF(ProgramInfo(1)), CleanUpCRLF(ProgramInfo(2)), CleanUpCRLF(LogicThat), LogicScreen, LogicApp)
+                CheckAndAddToCommandList(LCase(CleanUpCRLF(Phrase)), CleanUpCRLF(ProgramInfo(0)), CleanUpCRLF(ProgramInfo(1)), CleanUpCRLF(ProgramInfo(2)), CleanUpCRLF(ImportScope), ImportDirectX, ImportAppName)
             End If
         Next ' commands
         WriteCommandsToFile()
@@ -351,7 +343,7 @@ ImportListError:
 
         Dim ApplicationIndex As Integer
         For ApplicationIndex = 0 To NumChildNodes - 1
-            If Mid(Trim(TreeView1.Nodes.Item(ApplicationIndex).Text.ToString), 1, Len(Trim(CleanUpCRLF(Dataname)))).Equals(Trim(CleanUpCRLF(Dataname))) Then
+            If Mid(Trim(TreeView1.Nodes.Item(ApplicationIndex).Text), 1, Len(Trim(CleanUpCRLF(Dataname)))).Equals(Trim(CleanUpCRLF(Dataname))) Then
                 Exit For
             End If
         Next
@@ -360,10 +352,7 @@ ImportListError:
             TreeView1.CollapseAll()
 
 
-            Dim currentNode As System.Windows.Forms.TreeNode
-            currentNode = TreeView1.Nodes(ApplicationIndex)
-
-            TreeView1.SelectedNode = currentNode
+            TreeView1.SelectedNode = TreeView1.Nodes(ApplicationIndex)
 
             TreeView1.SelectedNode.Expand()
             TreeView1.SelectedNode.EnsureVisible()
