@@ -102,16 +102,16 @@ Partial Public Class frmMain
 
 
     ''' <summary>
-    ''' M = 1 gives the toggle wording; any other value gives the push-to-talk wording. The speech
-    ''' calls are asynchronous and queue in order, so the form closes while the first phrase is
-    ''' still playing.
+    ''' KeyMode 1 gives the toggle wording; any other value gives the push-to-talk wording. The
+    ''' speech calls are asynchronous and queue in order, so the form closes while the first phrase
+    ''' is still playing.
     ''' </summary>
-    Public Sub NotifyAcceptedKey(ByVal M As Integer)
+    Public Sub NotifyAcceptedKey(ByVal KeyMode As Integer)
 
         Voice.Speak("Key has been accepted.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
         ' This closes the newest open form, the key form that the option opened.
         System.Windows.Forms.Application.OpenForms(System.Windows.Forms.Application.OpenForms.Count - 1).Close()
-        If M = 1 Then
+        If KeyMode = 1 Then
             Voice.Speak("Press that key to turn the microphone on, and, off.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
         Else
             Voice.Speak("Press that key when you want me to listen.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
@@ -144,9 +144,9 @@ Partial Public Class frmMain
         If e.Button = System.Windows.Forms.MouseButtons.Left Then
             ReleaseCapture()
             ' Releasing mouse capture first lets Windows start its own move loop. Sending
-            ' WM_NCLBUTTONDOWN with HTCAPTION (2) then makes a drag anywhere on the form move the
+            ' WM_NCLBUTTONDOWN with HTCAPTION then makes a drag anywhere on the form move the
             ' window as if the title bar were dragged.
-            Win32API.SendMessage(Me.Handle.ToInt32(), WM_NCLBUTTONDOWN, 2, 0)
+            Win32API.SendMessage(Me.Handle.ToInt32(), WM_NCLBUTTONDOWN, HTCAPTION, 0)
             ' Same restore as ShowIfFaded, applied to this form, the one pressed.
             If Me.Opacity < 100 Then
                 Me.Opacity = 100
