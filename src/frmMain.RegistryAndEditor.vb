@@ -147,8 +147,8 @@ Partial Public Class frmMain
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub SetEventInterest(ByRef EventInterest As SpeechRecoEvents, ByRef EventCheckBox As Boolean)
-        If EventCheckBox Then
+    Private Sub SetEventInterest(ByRef EventInterest As SpeechRecoEvents, ByRef IsInterested As Boolean)
+        If IsInterested Then
             ' Or adds just this flag, and And Not clears just this flag, leaving the other event
             ' interests unchanged.
             RC.EventInterests = RC.EventInterests Or EventInterest
@@ -166,9 +166,9 @@ Partial Public Class frmMain
     Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterSelect
         Dim TrueFullPathToCompare As String
         Dim EnumerateHash As IDictionaryEnumerator
-        Dim PhrasingBuffer As TreeNode
+        Dim SelectedNode As TreeNode
         'See if a command was selected to its details
-        PhrasingBuffer = sender.SelectedNode
+        SelectedNode = sender.SelectedNode
         EnumerateHash = CommandList.GetEnumerator
         ' The loop does not stop at a match. If several entries share a path, the last one fills
         ' the fields.
@@ -178,7 +178,7 @@ Partial Public Class frmMain
             ' mail". This matches only while the tree's path separator is "\".
             TrueFullPathToCompare = EnumerateHash.Value.GetScope + "\" + Trim(Replace(EnumerateHash.Value.GetPhrase, "+", ""))
             'remember command list COMPLETE phrases are scope\phrase
-            If PhrasingBuffer.FullPath = TrueFullPathToCompare Then
+            If SelectedNode.FullPath = TrueFullPathToCompare Then
                 'check the proper command type box.
                 EventTextField.Text = EnumerateHash.Value.GetKeys
                 txtPhrase.Text = EnumerateHash.Value.GetPhrase
@@ -207,10 +207,9 @@ Partial Public Class frmMain
                     optScopeGlobal.Checked = True
                     optScopeSpecific.Checked = False
                 End If
-                ' 0 is Unchecked and 1 is Checked.
-                chkMisc.CheckState = 0
+                chkMisc.CheckState = CheckState.Unchecked
                 If EnumerateHash.Value.GetMisc Then
-                    chkMisc.CheckState = 1
+                    chkMisc.CheckState = CheckState.Checked
                 End If
                 Frame3.Visible = True
                 ' A type or status code not listed below leaves the options as they were.
@@ -346,21 +345,21 @@ Partial Public Class frmMain
         End If
     End Sub
     ''' <summary>
-    ''' Returns False at the first failed check, after speaking and showing the reason. ActChecked
+    ''' Returns False at the first failed check, after speaking and showing the reason. ActionName
     ''' is inserted into each message, so "Add" gives "Cannot Add." It returns True only when every
     ''' check passes.
     ''' </summary>
-    Private Function PhraseBoxValidated(ByVal ActChecked As String) As Object
+    Private Function PhraseBoxValidated(ByVal ActionName As String) As Object
         Dim userPhrase As String
-        Dim KeyString As String
-        Dim Value2 As String
+        Dim TextBeforeWildcard As String
+        Dim TextAfterWildcard As String
         userPhrase = Me.txtPhrase.Text
         PhraseBoxValidated = False
         If Len(Trim(userPhrase)) = 0 Then
             ' Speech is asynchronous so the message box appears without waiting for the voice to
             ' finish.
-            Voice.Speak("Cannot " & ActChecked & ".  You must enter a phrase.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
-            MsgBox("Cannot " & ActChecked & ".  You must enter a phrase.", MsgBoxStyle.OkOnly, Nothing)
+            Voice.Speak("Cannot " & ActionName & ".  You must enter a phrase.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
+            MsgBox("Cannot " & ActionName & ".  You must enter a phrase.", MsgBoxStyle.OkOnly, Nothing)
             txtPhrase.BackColor = System.Drawing.Color.Yellow
             txtPhrase.Focus()
             Exit Function
@@ -370,8 +369,8 @@ Partial Public Class frmMain
             Or InStr(userPhrase, "'") > 0 _
             Or InStr(userPhrase, "&") > 0 _
             Or InStr(userPhrase, """") > 0 Then
-            Voice.Speak("Cannot " & ActChecked & ".  No special characters permitted.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
-            MsgBox("Cannot " & ActChecked & ".  Command Name [" & userPhrase & "]" & vbCr & vbLf & "may contain only characters A-Z and 0-9." & vbCr & vbLf & "No special characters are permitted.", MsgBoxStyle.OkOnly, Nothing)
+            Voice.Speak("Cannot " & ActionName & ".  No special characters permitted.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
+            MsgBox("Cannot " & ActionName & ".  Command Name [" & userPhrase & "]" & vbCr & vbLf & "may contain only characters A-Z and 0-9." & vbCr & vbLf & "No special characters are permitted.", MsgBoxStyle.OkOnly, Nothing)
             txtPhrase.BackColor = System.Drawing.Color.Yellow
             txtPhrase.Focus()
             Exit Function
@@ -381,14 +380,14 @@ Partial Public Class frmMain
             ' The text before the first "?" and the text after it, with any further "?" removed,
             ' must both be non-blank. "open ? file" passes, while "open?" and "?file" are
             ' rejected.
-            KeyString = Mid(userPhrase, 1, InStr(userPhrase, "?") - 1)
+            TextBeforeWildcard = Mid(userPhrase, 1, InStr(userPhrase, "?") - 1)
             ' The padding keeps Mid's start inside the string when "?" is the last character. Trim
             ' removes the spaces again in the check below.
-            Value2 = Mid(userPhrase + "   ", InStr(userPhrase, "?") + 1, Len(userPhrase))
-            Value2 = Replace(Value2, "?", "")
-            If Len(Trim(KeyString)) = 0 Or Len(Trim(Value2)) = 0 Then
-                Voice.Speak("Cannot " & ActChecked & ".  Improper use of question mark.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
-                MsgBox("Cannot " & ActChecked & ".  Improper use of question mark.", MsgBoxStyle.OkOnly)
+            TextAfterWildcard = Mid(userPhrase + "   ", InStr(userPhrase, "?") + 1, Len(userPhrase))
+            TextAfterWildcard = Replace(TextAfterWildcard, "?", "")
+            If Len(Trim(TextBeforeWildcard)) = 0 Or Len(Trim(TextAfterWildcard)) = 0 Then
+                Voice.Speak("Cannot " & ActionName & ".  Improper use of question mark.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
+                MsgBox("Cannot " & ActionName & ".  Improper use of question mark.", MsgBoxStyle.OkOnly)
                 MsgBox("The question mark needs to be used as a 'wildcard' separating different parts of the phrase.", MsgBoxStyle.OkOnly)
                 txtPhrase.BackColor = System.Drawing.Color.Yellow
                 txtPhrase.Focus()
