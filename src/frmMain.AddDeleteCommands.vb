@@ -10,18 +10,17 @@ Partial Public Class frmMain
         KInput = New KEYBDINPUT
         KInput.wVk = bKey
         KInput.dwFlags = 0
-        GInput(0).dwType = 1
+        GInput(0).dwType = INPUT_KEYBOARD
         GInput(0).xi = KInput
-        KInput.wVk = bKey
-        KInput.dwFlags = 2
-        GInput(1).dwType = 1
+        KInput.dwFlags = KEYEVENTF_KEYUP
+        GInput(1).dwType = INPUT_KEYBOARD
         GInput(1).xi = KInput
         SendInput(2, GInput, System.Runtime.InteropServices.Marshal.SizeOf(GInput(0)))
     End Sub
 
     Public Sub PressKeyVK(ByVal keyPress As enumKeys)
-        Win32API.keybd_event(keyPress, Win32API.MapVirtualKey(keyPress, 0), 1, 0)
-        Win32API.keybd_event(keyPress, Win32API.MapVirtualKey(keyPress, 0), 3, 0)
+        Win32API.keybd_event(keyPress, Win32API.MapVirtualKey(keyPress, 0), KEYEVENTF_EXTENDEDKEY, 0)
+        Win32API.keybd_event(keyPress, Win32API.MapVirtualKey(keyPress, 0), KEYEVENTF_EXTENDEDKEY Or KEYEVENTF_KEYUP, 0)
     End Sub
 
     ''' <summary>
@@ -46,20 +45,20 @@ Partial Public Class frmMain
         Dim FullRuleName As String
         Dim FoundPhrase As String
         Dim Found As Boolean
-        Dim FoundID As Integer
-        Dim LastId As Integer
+        Dim HighestID As Integer
+        Dim NewCommandID As Integer
         Dim LowerPhrase As String
         Dim OkToAdd As Boolean = True
-        FoundID = 0
+        HighestID = 0
         MyPhrase = CheckedPhrase(MyPhrase)
         ' The rule name drops "+" and "?" and is lower-cased. For example, "Play+ Music?" gives
         ' "play music".
         LowerPhrase = LCase(Replace(Replace(RTrim(LTrim(MyPhrase)), "+", ""), "?", ""))
         Dim PlainPhrase As String = Replace(RTrim(LTrim(MyPhrase)), "+", "")
-        Dim NewFullRuleName As String = MyScope & "\" & LCase(LowerPhrase)
+        Dim NewFullRuleName As String = MyScope & "\" & LowerPhrase
         ic = CommandList.GetEnumerator()
         Found = False
-        LastId = 0
+        NewCommandID = 0
         Do While ic.MoveNext()
             Dim CurrentScope As String
             Dim CurrentPhrase As String = Trim(Replace(Trim(ic.Value.GetPhrase()), "+", ""))
@@ -72,17 +71,17 @@ Partial Public Class frmMain
             End If
             ' The highest ID is tracked for allocating a new one. The loop exits early only when
             ' nothing will be added, so the maximum is complete whenever it is used.
-            If ic.Value.GetID() > FoundID Then FoundID = ic.Value.GetID()
+            If ic.Value.GetID() > HighestID Then HighestID = ic.Value.GetID()
             If LCase(FoundPhrase) = LCase(PlainPhrase) And FullRuleName <> NewFullRuleName Then
                 Found = True
-                LastId = ic.Value.GetID()
+                NewCommandID = ic.Value.GetID()
             End If
         Loop
         If OkToAdd Then
-            FoundID = FoundID + 1
-            If LastId = 0 Then LastId = FoundID
+            HighestID = HighestID + 1
+            If NewCommandID = 0 Then NewCommandID = HighestID
             LowerPhrase = LCase(Trim(Replace(Replace(MyPhrase, "+", ""), "?", "")))
-            Dim NewCommand As CommandClass = New CommandClass(LastId, LowerPhrase, MyType, CheckedPhrase(MyPhrase), MyDirectX, MyAppName, MyKeys, True, 2, "A"c, MyScope, MySayThis, False)
+            Dim NewCommand As CommandClass = New CommandClass(NewCommandID, LowerPhrase, MyType, CheckedPhrase(MyPhrase), MyDirectX, MyAppName, MyKeys, True, 2, "A"c, MyScope, MySayThis, False)
             ' Keep at least 10 spare slots past the ID, and grow to ID + 100 when the margin runs
             ' out.
             If NewCommand.GetID() > UBound(CommandNames, 1) - 10 Or NewCommand.GetID() > UBound(CommandScope, 1) - 10 Then
@@ -164,8 +163,8 @@ Partial Public Class frmMain
     Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
         Dim newcommand As CommandClass
         Dim ic As System.Collections.IDictionaryEnumerator
-        Dim holdept As String
-        Dim holdscop As String
+        Dim StoredPhrase As String
+        Dim StoredScope As String
         Dim ValidScope As String
         Dim MyKey As String
         Dim MyPhrase As String
@@ -173,9 +172,9 @@ Partial Public Class frmMain
         Dim FullNameOfMatchedRule As String
         Dim FullNameOfNewRule As String
         Dim MatchedScope As String
-        Dim LastId As Integer
+        Dim NewCommandID As Integer
         Dim Found As Boolean
-        Dim FoundID As Integer
+        Dim HighestID As Integer
         Dim FoundPhrase As String
         ' MyKey drops both "+" and "?", but MyPhrase keeps "?". For example, " Play+ it? " gives
         ' MyKey "Play it" and MyPhrase "Play it?".
@@ -211,39 +210,39 @@ Partial Public Class frmMain
             EventTextField.Focus()
             Exit Sub
         End If
-        FoundID = 0
+        HighestID = 0
         ic = CommandList.GetEnumerator()
         CurrentPhrase = Microsoft.VisualBasic.Trim(txtPhrase.Text)
-        LastId = 0
+        NewCommandID = 0
         Found = False
         Do While ic.MoveNext()
             FoundPhrase = Microsoft.VisualBasic.Trim(Replace(ic.Value.GetPhrase(), "+", ""))
-            holdscop = ic.Value.GetScope()
-            FullNameOfMatchedRule = holdscop & "\" & FoundPhrase
-            holdept = Microsoft.VisualBasic.Trim(ic.Value.GetPhrase())  ' Get the spoken phrase
+            StoredScope = ic.Value.GetScope()
+            FullNameOfMatchedRule = StoredScope & "\" & FoundPhrase
+            StoredPhrase = Microsoft.VisualBasic.Trim(ic.Value.GetPhrase())  ' Get the spoken phrase
             ' This is a case-insensitive match on the full trimmed text, "+" included, within the
             ' same scope only.
-            If LCase(CurrentPhrase) = LCase(holdept) And holdscop = ValidScope Then
+            If LCase(CurrentPhrase) = LCase(StoredPhrase) And StoredScope = ValidScope Then
                 Voice.Speak("Cannot add.  The phrase you have entered closely matches another that has already been defined for use in this context.  Please enter a unique phrase.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
                 MsgBox("Cannot add.  The phrase you have entered closely matches another that has already been defined for use in this context.  Please enter a unique phrase.")
                 txtPhrase.BackColor = System.Drawing.Color.Yellow
                 txtPhrase.Focus()
                 Exit Sub
             End If
-            If ic.Value.GetID > FoundID Then FoundID = ic.Value.GetID()
+            If ic.Value.GetID > HighestID Then HighestID = ic.Value.GetID()
             ' The same phrase already used in another scope gives its ID to the new command. All
             ' scopes of one phrase share one slot in CommandNames and CommandScope.
             If LCase(FoundPhrase) = LCase(MyPhrase) And FullNameOfMatchedRule <> FullNameOfNewRule Then
                 Found = True
-                LastId = ic.Value.GetID
-                MatchedScope = holdscop
+                NewCommandID = ic.Value.GetID
+                MatchedScope = StoredScope
             End If
         Loop
         ' When no other scope uses the phrase, the new ID is one past the highest existing ID. For
         ' example, IDs 1, 4 and 7 give 8.
-        FoundID = FoundID + 1
-        If LastId = 0 Then LastId = FoundID
-        newcommand = New CommandClass(LastId, txtPhrase.Text, IIf(optCTypeK.Checked, "K", IIf(optCTypeD.Checked, "D", "C")), txtPhrase.Text, _
+        HighestID = HighestID + 1
+        If NewCommandID = 0 Then NewCommandID = HighestID
+        newcommand = New CommandClass(NewCommandID, txtPhrase.Text, IIf(optCTypeK.Checked, "K", IIf(optCTypeD.Checked, "D", "C")), txtPhrase.Text, _
                                     chkDirectX.Checked, txtNoun.Text, EventTextField.Text, IIf(Me.chkMisc.CheckState = System.Windows.Forms.CheckState.Checked, True, False), 2, _
                                     IIf(optStatusI.Checked, "I", IIf(optStatusC.Checked, "C", "A")), IIf(optScopeSpecific.Checked = True And Microsoft.VisualBasic.Len(txtActiveApp.Text) > 0, txtActiveApp.Text, "Global"), txtSayThis.Text, False)
         ' Grow the slot arrays 100 past the new ID so later adds rarely need another ReDim. Both
@@ -255,7 +254,7 @@ Partial Public Class frmMain
         CommandList.Add(newcommand.GetScope() & "\" & newcommand.GetRuleName(), newcommand)
         ' CommandScope holds a "|"-terminated list of every scope that shares this ID, such as
         ' "Global|notepad|".
-        CommandScope(LastId) = CommandScope(LastId) & newcommand.GetScope() & "|"
+        CommandScope(NewCommandID) = CommandScope(NewCommandID) & newcommand.GetScope() & "|"
         CommandNames(newcommand.GetID) = newcommand.GetRuleName
         ' These three calls keep the saved file, the recognition grammar and the tree in step with
         ' CommandList.
@@ -281,9 +280,9 @@ Partial Public Class frmMain
         Dim CurrentScopeName As String
         Dim CurrentFullRuleName As String
         Dim MoreThanOneCommand As Boolean
-        Dim TreeNode As System.Windows.Forms.TreeNode = TreeView1.SelectedNode
+        Dim SelectedNode As System.Windows.Forms.TreeNode = TreeView1.SelectedNode
 
-        If TreeNode Is Nothing Then
+        If SelectedNode Is Nothing Then
             cmdUpdate.Enabled = False
             Voice.Speak("Need to select from list on left", SpeechVoiceSpeakFlags.SVSFlagsAsync)
             MsgBox("Need to select from list on left.")
@@ -293,24 +292,24 @@ Partial Public Class frmMain
         MoreThanOneCommand = False
         ' A path without "\" is a top-level scope node, so the whole scope is being deleted, not
         ' one command.
-        If InStr(TreeNode.FullPath, "\") = 0 Then
+        If InStr(SelectedNode.FullPath, "\") = 0 Then
             ' Global cannot be deleted as a whole. Its commands can only be deleted one at a time.
-            If TreeNode.FullPath = "Global" Then
+            If SelectedNode.FullPath = "Global" Then
                 Voice.Speak("Deleting all Global commands would seriously reduce your ability to use this program.  If you need to delete a Global command, you will need to select that command from the list below. Ok?", SpeechVoiceSpeakFlags.SVSFlagsAsync)
                 MsgBox("Deleting all Global commands would seriously reduce your ability to use this program." & vbCrLf & vbCrLf & "If you need to delete a Global command, you will need to select that command from the list below.", MsgBoxStyle.MsgBoxSetForeground)
             Else
-                Voice.Speak("Are you sure you wish to delete all voice commands for " & TreeNode.FullPath & "?", SpeechVoiceSpeakFlags.SVSFlagsAsync)
-                If MsgBox("Are you sure you wish to delete all voice commands for " & TreeNode.FullPath & "?", MsgBoxStyle.YesNoCancel + MsgBoxStyle.MsgBoxSetForeground) = MsgBoxResult.Yes Then
+                Voice.Speak("Are you sure you wish to delete all voice commands for " & SelectedNode.FullPath & "?", SpeechVoiceSpeakFlags.SVSFlagsAsync)
+                If MsgBox("Are you sure you wish to delete all voice commands for " & SelectedNode.FullPath & "?", MsgBoxStyle.YesNoCancel + MsgBoxStyle.MsgBoxSetForeground) = MsgBoxResult.Yes Then
                     Dim CommandsToDelete As String = ""
                     Dim CommandsToDeleteArray() As String
-                    Dim mydelname As String
+                    Dim CommandKey As String
                     ' Matching keys are collected into a string and removed only after the loop,
                     ' because removing from a Hashtable while enumerating it breaks the
                     ' enumerator.
                     Do While ic.MoveNext()
                         CurrentRuleName = Microsoft.VisualBasic.Trim(Replace(ic.Value.GetPhrase(), "+", ""))
                         CurrentScopeName = ic.Value.GetScope()
-                        If TreeNode.Text = CurrentScopeName Then
+                        If SelectedNode.Text = CurrentScopeName Then
                             CommandsToDelete = CommandsToDelete & CurrentScopeName & "\" & ic.Value.GetRuleName() & "|"
                             ' This updates only the slot arrays. The CommandList entry is removed
                             ' later by key.
@@ -320,8 +319,8 @@ Partial Public Class frmMain
                     ' The trailing "|" leaves an empty last element. Hashtable.Remove does nothing
                     ' for a key that is not present.
                     CommandsToDeleteArray = Microsoft.VisualBasic.Split(CommandsToDelete, "|")
-                    For Each mydelname In CommandsToDeleteArray
-                        CommandList.Remove(mydelname)
+                    For Each CommandKey In CommandsToDeleteArray
+                        CommandList.Remove(CommandKey)
                     Next
                     WriteCommandsToFile()
                     LoadDefaultCnCGrammar()
@@ -336,10 +335,10 @@ Partial Public Class frmMain
             CurrentFullRuleName = CurrentScopeName & "\" & CurrentRuleName
             ' This is set when the same rule name also exists under another scope, meaning the ID
             ' slot is shared and must outlive this deletion.
-            If TreeNode.Text = CurrentRuleName And TreeNode.FullPath <> CurrentFullRuleName Then
+            If SelectedNode.Text = CurrentRuleName And SelectedNode.FullPath <> CurrentFullRuleName Then
                 MoreThanOneCommand = True
             End If
-            If TreeNode.FullPath = CurrentFullRuleName Then
+            If SelectedNode.FullPath = CurrentFullRuleName Then
                 FoundRuleName = CurrentRuleName
                 FoundID = ic.Value.GetID
                 FoundFullRuleName = CurrentFullRuleName
