@@ -13,7 +13,7 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     Private Sub cmdUpdate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdUpdate.Click
-        Dim thisSearchRule, thisRuleName As String
+        Dim MatchedKey As String
         ' -1 means "not found". It stays -1 unless the loop below matches the selected node, and
         ' the check after the loop relies on that.
         Dim thisID As Long = -1
@@ -43,8 +43,8 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        Dim nodeNew As System.Windows.Forms.TreeNode = TreeView1.SelectedNode
-        If nodeNew Is Nothing Then
+        Dim SelectedNode As System.Windows.Forms.TreeNode = TreeView1.SelectedNode
+        If SelectedNode Is Nothing Then
             ' Update is disabled until a node is selected again.
             cmdUpdate.Enabled = False
             Voice.Speak("Need to select from list on left.", SpeechVoiceSpeakFlags.SVSFlagsAsync)
@@ -53,19 +53,17 @@ Partial Public Class frmMain
         End If
         Dim CommandListEnumerator As IDictionaryEnumerator
         CommandListEnumerator = CommandList.GetEnumerator
-        Dim thisScope, thisNode, thisScopeQualifiedRule, RuleInEditBox As String
+        Dim PreviousScope, thisScopeQualifiedRule As String
         While CommandListEnumerator.MoveNext
             ' The tree path is rebuilt as scope, a backslash, then the phrase with every "+"
             ' removed and trimmed, so it can match TreeView FullPath. The loop never exits early,
             ' so if several commands match, the last one enumerated wins.
             thisScopeQualifiedRule = CommandListEnumerator.Value.GetScope + "\" + Trim(Replace(CommandListEnumerator.Value.GetPhrase, "+", ""))
-            thisScope = CommandListEnumerator.Value.GetScope
-            If nodeNew.FullPath = thisScopeQualifiedRule Then
-                thisRuleName = CommandListEnumerator.Value.GetName
-                thisSearchRule = CommandListEnumerator.Key
+            If SelectedNode.FullPath = thisScopeQualifiedRule Then
+                MatchedKey = CommandListEnumerator.Key
                 thisID = CommandListEnumerator.Value.GetID
                 thisComType = CommandListEnumerator.Value.GetcomType
-                thisNode = thisScope
+                PreviousScope = CommandListEnumerator.Value.GetScope
             End If
         End While
 
@@ -75,37 +73,36 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        Dim actualyUpdateThisRule As CommandClass
-        RuleInEditBox = Me.RuleInEditBox
+        Dim UpdatedCommand As CommandClass
         ' Type falls back to the type already stored when none of K, D or S is checked, and
         ' optCTypeS maps to "C". Status is "I" or "C" from the options, else "A".
-        actualyUpdateThisRule = New CommandClass(thisID, txtPhrase.Text, IIf(optCTypeK.Checked, "K", IIf(optCTypeD.Checked, "D", IIf(optCTypeS.Checked, "C", thisComType))), txtPhrase.Text, chkDirectX.Checked, txtNoun.Text, EventTextField.Text, IIf(chkMisc.CheckState = CheckState.Checked, True, False), 2, IIf(optStatusI.Checked, "I", IIf(optStatusC.Checked, "C", "A")), ValidatedScope,
+        UpdatedCommand = New CommandClass(thisID, txtPhrase.Text, IIf(optCTypeK.Checked, "K", IIf(optCTypeD.Checked, "D", IIf(optCTypeS.Checked, "C", thisComType))), txtPhrase.Text, chkDirectX.Checked, txtNoun.Text, EventTextField.Text, IIf(chkMisc.CheckState = CheckState.Checked, True, False), 2, IIf(optStatusI.Checked, "I", IIf(optStatusC.Checked, "C", "A")), ValidatedScope,
                                                     txtSayThis.Text, False)
 
 
         ' The stored command is keyed as scope & "\" & rule name. The matched entry is edited in
         ' place through its setters, then filed again under the key its new scope and phrase give;
         ' otherwise the newly built command is added.
-        If CommandList.Contains(thisSearchRule) Then
-            CommandList(thisSearchRule).SetKeys(EventTextField.Text)
-            CommandList(thisSearchRule).SetSay(Trim(txtSayThis.Text))
-            CommandList(thisSearchRule).SetStatus(IIf(optStatusI.Checked, "I", IIf(optStatusC.Checked, "C", "A")))
-            CommandList(thisSearchRule).SetPhrase(Trim(txtPhrase.Text))
-            CommandList(thisSearchRule).SetDirectX(IIf(chkDirectX.CheckState = CheckState.Checked, True, False))
-            CommandList(thisSearchRule).SetScope(ValidatedScope)
-            CommandList(thisSearchRule).SetNoun(Trim(txtNoun.Text))
+        If CommandList.Contains(MatchedKey) Then
+            CommandList(MatchedKey).SetKeys(EventTextField.Text)
+            CommandList(MatchedKey).SetSay(Trim(txtSayThis.Text))
+            CommandList(MatchedKey).SetStatus(IIf(optStatusI.Checked, "I", IIf(optStatusC.Checked, "C", "A")))
+            CommandList(MatchedKey).SetPhrase(Trim(txtPhrase.Text))
+            CommandList(MatchedKey).SetDirectX(IIf(chkDirectX.CheckState = CheckState.Checked, True, False))
+            CommandList(MatchedKey).SetScope(ValidatedScope)
+            CommandList(MatchedKey).SetNoun(Trim(txtNoun.Text))
             ' A stored type of "S" is kept whatever option is checked. Otherwise the options are
             ' tested in the order K, D, M, L, E (which maps to "S"), and "C" is used when none is
             ' checked.
-            CommandList(thisSearchRule).SetcomType(IIf(CommandList(thisSearchRule).GetcomType = "S", "S", IIf(optCTypeK.Checked, "K", IIf(optCTypeD.Checked, "D", IIf(optCTypeM.Checked, "M", IIf(optCTypeL.Checked, "L", IIf(optCTypeE.Checked, "S", "C")))))))
-            CommandList(thisSearchRule).SetMisc(IIf(chkMisc.CheckState = CheckState.Checked, True, False))
-            CommandList(thisSearchRule).SetName(actualyUpdateThisRule.GetName)
-            actualyUpdateThisRule = CommandList(thisSearchRule)
-            CommandList.Remove(thisSearchRule)
-            CommandScope(thisID) = Mid(Replace("|" & CommandScope(thisID), "|" & thisNode & "|", "|"), 2)
-            CommandList(actualyUpdateThisRule.GetScope & "\" & actualyUpdateThisRule.GetRuleName) = actualyUpdateThisRule
+            CommandList(MatchedKey).SetcomType(IIf(CommandList(MatchedKey).GetcomType = "S", "S", IIf(optCTypeK.Checked, "K", IIf(optCTypeD.Checked, "D", IIf(optCTypeM.Checked, "M", IIf(optCTypeL.Checked, "L", IIf(optCTypeE.Checked, "S", "C")))))))
+            CommandList(MatchedKey).SetMisc(IIf(chkMisc.CheckState = CheckState.Checked, True, False))
+            CommandList(MatchedKey).SetName(UpdatedCommand.GetName)
+            UpdatedCommand = CommandList(MatchedKey)
+            CommandList.Remove(MatchedKey)
+            CommandScope(thisID) = Mid(Replace("|" & CommandScope(thisID), "|" & PreviousScope & "|", "|"), 2)
+            CommandList(UpdatedCommand.GetScope & "\" & UpdatedCommand.GetRuleName) = UpdatedCommand
         Else
-            CommandList.Add(thisSearchRule, actualyUpdateThisRule)
+            CommandList.Add(MatchedKey, UpdatedCommand)
         End If
 
 
@@ -335,7 +332,7 @@ Partial Public Class frmMain
         SetCurrentUserRegistryKey(mySettings, "FloatOnScreen", IIf(chkMove.Checked, "T", "F"))
         SetCurrentUserRegistryKey(mySettings, "FadeScreen", IIf(chkFade.Checked, "T", "F"))
         ' The fade percent is stored exactly as typed, with no numeric check here.
-        SetCurrentUserRegistryKey(mySettings, "FadePercent", Convert.ToString(txtFadePercent.Text))
+        SetCurrentUserRegistryKey(mySettings, "FadePercent", txtFadePercent.Text)
         SetCurrentUserRegistryKey(mySettings, "AudioFeedback", IIf(chkAudioFeedback.Checked, "T", "F"))
         SetCurrentUserRegistryKey(mySettings, "AttentionMode", Convert.ToString(AttentionMode)) ' Store True or False in the "AttentionMode" folder under myKey
 
