@@ -1132,7 +1132,7 @@ CreateCommandErr:       'if we encounter an error on the command
             ' key, shows the duplicate message. If there is none, the loop runs to the end and
             ' execution drops into CreateCommandFailed.
             If commandEnumerator.Value.GetRuleName = CommandDefinition.GetRuleName And commandEnumerator.Value.GetScope = CommandDefinition.GetScope Then
-                MsgBox("Error. Duplicate Command Phrase [" & CommandDefinition.GetRuleName & "]", WM_CLOSE)
+                MsgBox("Error. Duplicate Command Phrase [" & CommandDefinition.GetRuleName & "]", MsgBoxStyle.Critical)
                 ' This returns without calling WriteCommandsToFile and without ending the
                 ' application. CommandList then holds only the commands added before the rejected
                 ' one, and the CommandScope slots from that ID on stay blank.
@@ -1144,7 +1144,7 @@ CreateCommandErr:       'if we encounter an error on the command
 CreateCommandFailed:
         ' Whatever led here, this path continues to End below. No command file is written and the
         ' whole process stops.
-        MsgBox("Error creating the command file!" & vbCrLf & "Improper Syntax in: CreateCommandFile()" & vbCrLf & "Please contact e-Speaking for support.", WM_CLOSE)
+        MsgBox("Error creating the command file!" & vbCrLf & "Improper Syntax in: CreateCommandFile()" & vbCrLf & "Please contact e-Speaking for support.", MsgBoxStyle.Critical)
         End  'exits the application because without a command file it's useless
     End Sub
 #End Region
