@@ -189,7 +189,6 @@ Partial Public Class frmMain
             HelpTutorialsURL = "http://www.voicevendor.example/demos.htm"
         ElseIf (InStr(ainfo.Title(), "Calsarex for Windows") > 0) Then
             Me.Text = "Calsarex for Windows"
-            Me.Text = Me.Text
 
             ApplicationName = "Calsarex"
             ApplicationShortName = "Calsarex"
@@ -219,7 +218,6 @@ Partial Public Class frmMain
 
         ElseIf (InStr(ainfo.Title(), "Calsarex for Skype") > 0) Then
             Me.Text = "Calsarex for Skype"
-            Me.Text = Me.Text
 
             ApplicationName = "Calsarex"
             ApplicationShortName = "Calsarex"
@@ -453,7 +451,7 @@ Partial Public Class frmMain
         chkInvalidScope.Checked = IIf(CheckSetting(mySettings, "InvalidScope", DefaultInvalidScope) = "T", True, False)
         txtInvalidScope.Text = CheckSetting(mySettings, "InvalidScopeMessage", "[C] is not a global command nor has it been assigned for use with the active application called [A]")
 
-        chkDirectX.Visible = IIf(InStr(ainfo.Title(), "Calsarex") > 0, False, False)
+        chkDirectX.Visible = False
 
         chkReadDialogs.Checked = IIf(CheckSetting(mySettings, "ReadDialogs", DefaultReadDialogs) = "T", True, False)
         ' Under Option Strict Off, "* 1" converts the stored string to a number, so the value must
@@ -679,24 +677,24 @@ Partial Public Class frmMain
 
             ' The loop body is empty. Reading RC.Recognizer inside this Try makes a missing
             ' recognizer fail here, where the SAPI message and exit are handled.
-            For Each sotken As SpeechLib.ISpeechObjectToken In RC.Recognizer.GetRecognizers
+            For Each token As SpeechLib.ISpeechObjectToken In RC.Recognizer.GetRecognizers
             Next
         Catch es As Exception
             If InStr(ainfo.Title, "Calsarex") > 0 Then
-                If MsgBox("Calsarex requires the use of the Microsoft Speech Application Program Interface (SAPI)." & vbCrLf & "Microsoft SAPI has not been installed on your system yet." & vbCrLf & "You need to download Microsoft SAPI from the Microsoft website." & vbCrLf & "evveTo cannot continue without this component from Microsoft." & vbCrLf & "Would you like more information about this?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = 6 Then
-                    If MsgBox("More information is available at: http://www.productsite.example/sapi.htm" & vbCrLf & vbCrLf & "Would you like to go there now?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = 6 Then
+                If MsgBox("Calsarex requires the use of the Microsoft Speech Application Program Interface (SAPI)." & vbCrLf & "Microsoft SAPI has not been installed on your system yet." & vbCrLf & "You need to download Microsoft SAPI from the Microsoft website." & vbCrLf & "evveTo cannot continue without this component from Microsoft." & vbCrLf & "Would you like more information about this?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = MsgBoxResult.Yes Then
+                    If MsgBox("More information is available at: http://www.productsite.example/sapi.htm" & vbCrLf & vbCrLf & "Would you like to go there now?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = MsgBoxResult.Yes Then
                         Process.Start("http://www.productsite.example/sapi.htm")
                     End If
                 End If
             ElseIf InStr(ainfo.Title, "SyleRa") > 0 Then
-                If MsgBox("SyleRa requires the use of the Microsoft Speech Application Program Interface (SAPI)." & vbCrLf & "Microsoft SAPI has not been installed on your system yet." & vbCrLf & "You need to download Microsoft SAPI from the Microsoft website." & vbCrLf & "evveTo cannot continue without this component from Microsoft." & vbCrLf & "Would you like more information about this?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = 6 Then
-                    If MsgBox("More information is available at: http://www.secondproduct.example/sapi.htm" & vbCrLf & vbCrLf & "Would you like to go there now?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = 6 Then
+                If MsgBox("SyleRa requires the use of the Microsoft Speech Application Program Interface (SAPI)." & vbCrLf & "Microsoft SAPI has not been installed on your system yet." & vbCrLf & "You need to download Microsoft SAPI from the Microsoft website." & vbCrLf & "evveTo cannot continue without this component from Microsoft." & vbCrLf & "Would you like more information about this?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = MsgBoxResult.Yes Then
+                    If MsgBox("More information is available at: http://www.secondproduct.example/sapi.htm" & vbCrLf & vbCrLf & "Would you like to go there now?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = MsgBoxResult.Yes Then
                         Process.Start("http://www.secondproduct.example/sapi.htm")
                     End If
                 End If
             Else
-                If MsgBox("evveTo requires the use of the Microsoft Speech Application Program Interface (SAPI)." & vbCrLf & "Microsoft SAPI has not been installed on your system yet." & vbCrLf & "You need to download Microsoft SAPI from the Microsoft website." & vbCrLf & "evveTo cannot continue without this component from Microsoft." & vbCrLf & "Would you like more information about this?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = 6 Then
-                    If MsgBox("More information is available at: http://www.voicevendor.example/sapi.htm" & vbCrLf & vbCrLf & "Would you like to go there now?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = 6 Then
+                If MsgBox("evveTo requires the use of the Microsoft Speech Application Program Interface (SAPI)." & vbCrLf & "Microsoft SAPI has not been installed on your system yet." & vbCrLf & "You need to download Microsoft SAPI from the Microsoft website." & vbCrLf & "evveTo cannot continue without this component from Microsoft." & vbCrLf & "Would you like more information about this?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = MsgBoxResult.Yes Then
+                    If MsgBox("More information is available at: http://www.voicevendor.example/sapi.htm" & vbCrLf & vbCrLf & "Would you like to go there now?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = MsgBoxResult.Yes Then
                         Process.Start("http://www.voicevendor.example/sapi.htm")
                     End If
                 End If
@@ -760,9 +758,9 @@ Partial Public Class frmMain
             If fGrammarLoaded = True Then
                 Exit Do
             Else
-                If MsgBox("Initial Load Error reading the XML file." + vbCrLf + "Would you like to continue?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = 6 Then
+                If MsgBox("Initial Load Error reading the XML file." + vbCrLf + "Would you like to continue?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = MsgBoxResult.Yes Then
                     MsgBox("The XML file will need to be fixed or regenerated." + vbCrLf + "If it is regenerated, then you will loose the" + vbCrLf + "previous commands you may have created." + vbCrLf + "If you choose to have the XML file regenerated, then" + vbCrLf + "you will loose commands you previously created.", vbOKOnly)
-                    If MsgBox("Would you like me to regenerate the XML file?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = 6 Then
+                    If MsgBox("Would you like me to regenerate the XML file?", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.MsgBoxSetForeground, Nothing) = MsgBoxResult.Yes Then
                         CreateCommandFile()
                     Else
                         MsgBox("The XML file is stored in your MyDocuments folder at: " + vbCrLf + CommandFileName + vbCrLf + vbCrLf + "If you are interested, " + ApplicationVendor + " can make an attempt" + vbCrLf + "to repair the file and examine the cause for the error message." + vbCrLf + "Please email the above XML file as an attachment and" + vbCrLf + "send it to: " + ApplicationSupportEmail + vbCrLf + vbCrLf + "Sorry for this inconvenience.", vbOKOnly)
@@ -945,10 +943,6 @@ Partial Public Class frmMain
 
             With TreeView1
                 .Width = .Width + 50
-            End With
-
-            With TreeView1
-                .Width = .Width + 0
             End With
         End If
 
