@@ -138,13 +138,13 @@ Partial Public Class frmMain
 	End Sub
 
 	Private Function HookButtonIsChecked() As Object
-        Dim aletter As Object
+        Dim AnyKeySet As Object
 
-        aletter = False
+        AnyKeySet = False
         ' Returns True if any of the four hotkey values is set.
-        If kbdHook.ValueForToggle > 0 Or kbdHook.ValueForPTT > 0 Then aletter = True
-        If kbdHook.ValueForDictToggle > 0 Or kbdHook.ValueForPTD > 0 Then aletter = True
-        HookButtonIsChecked = aletter
+        If kbdHook.ValueForToggle > 0 Or kbdHook.ValueForPTT > 0 Then AnyKeySet = True
+        If kbdHook.ValueForDictToggle > 0 Or kbdHook.ValueForPTD > 0 Then AnyKeySet = True
+        HookButtonIsChecked = AnyKeySet
 	End Function
 
 	Private Sub chkSayThis_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkSayThis.CheckedChanged
@@ -262,7 +262,7 @@ Partial Public Class frmMain
     ' look up what object type to use when processing commands.
     Private Sub iTunesPlayListsToDialog()
         Dim MyLibrary As Object
-        Dim App, Playlists, Count, tracks As Object
+        Dim App, Playlists, Count, Playlist As Object
         Dim i As Integer
         Dim AddItem As Boolean
 
@@ -288,34 +288,34 @@ Partial Public Class frmMain
         Count = Playlists.Count
 
         For i = 1 To Count
-            tracks = Playlists.Item(i)
+            Playlist = Playlists.Item(i)
 
-            If tracks.Tracks.Count > 0 Then
+            If Playlist.Tracks.Count > 0 Then
                 AddItem = True
                 ' InStr returning 1 means the name starts with this text, so any playlist with
                 ' this prefix is excluded.
-                If InStr(LCase(tracks.Name), "podcasts") = 1 Then
+                If InStr(LCase(Playlist.Name), "podcasts") = 1 Then
                     AddItem = False
                 End If
 
-                If InStr(LCase(tracks.Name), "party shuffle") = 1 Then
+                If InStr(LCase(Playlist.Name), "party shuffle") = 1 Then
                     AddItem = False
                 End If
 
-                If InStr(LCase(tracks.Name), "90's music") = 1 Then
+                If InStr(LCase(Playlist.Name), "90's music") = 1 Then
                     AddItem = False
                 End If
 
-                If InStr(LCase(tracks.Name), "top 25 most played") = 1 Then
+                If InStr(LCase(Playlist.Name), "top 25 most played") = 1 Then
                     AddItem = False
                 End If
 
                 If AddItem Then
-                    lstDialogItems.Items.Add("Play " & tracks.Name)
+                    lstDialogItems.Items.Add("Play " & Playlist.Name)
                     ' Hashtable.Add throws on a duplicate key, so a repeated playlist name jumps
                     ' to the error handler and ends the loop. The list box has already received
                     ' that entry, so it then holds one item more than DialogListTypes.
-                    DialogListTypes.Add("Play " & tracks.Name, "iTunes")
+                    DialogListTypes.Add("Play " & Playlist.Name, "iTunes")
                 End If
             End If
         Next
