@@ -305,8 +305,8 @@ Partial Public Class frmMain
         TutorialChild.Show()
     End Sub
 
-    Public Function UpdateTutorialsURL() As String
-        UpdateTutorialsURL = HelpTutorialsURL
+    Public Function GetTutorialsURL() As String
+        GetTutorialsURL = HelpTutorialsURL
     End Function
     Public Sub SetTutorial(ByVal TempTopic As Integer)
         TutorialTopic = TempTopic

@@ -17,19 +17,15 @@ Partial Public Class frmMain
     ''' such as TutorialStep, TutorialTargetWord and TutorialLoopCounter.
     ''' </summary>
     Sub TutorialTimerProcessor()
-        Dim Tutorialspoint As System.Drawing.Point
+        Dim TutorialPoint As System.Drawing.Point
         Dim TutorialEnum As IDictionaryEnumerator
         Dim TutorialPhraseWord As String
         Dim TutorialAppScope As String
         Dim TutorialKey As String
         Dim LookupClass As CommandClass
         Dim TutorialClass As CommandClass
-        Dim TutorialPreviousWord As String
-        Dim TutorialResumeWord As String
-        Dim TutorialCloseMenuWord As String
-        Dim TutorialOpenNotePad As String
-        Dim TutorialCloseNotePad As String
-        Dim TutorialOpenFile As String
+        Dim TutorialAttentionWord As String
+        Dim TutorialStandbyWord As String
         Dim TutorialShowCommands As String
 
         ' Lesson 1 covers the basic voice commands. Steps that wait for speech compare nothing
@@ -118,13 +114,13 @@ Partial Public Class frmMain
                     ' The step stays at 9 until the flag turns True, so repeated calls just fall
                     ' through.
                     If TutorialTargetWordSpoken = True Then
-                        ' TutorialPreviousWord is only used in the sentence below, because locals
+                        ' TutorialAttentionWord is only used in the sentence below, because locals
                         ' do not survive to the next call.
-                        TutorialPreviousWord = TutorialTargetWord
+                        TutorialAttentionWord = TutorialTargetWord
                         TutorialTargetWord = ""
                         TutorialTargetWordSpoken = False
                         Voice.Speak("Very good.  ")
-                        Voice.Speak("You can say " & TutorialPreviousWord & " when you want to get my attention.")
+                        Voice.Speak("You can say " & TutorialAttentionWord & " when you want to get my attention.")
                         TutorialStep = TutorialStep + 1
                     End If
                 Case 10
@@ -135,11 +131,11 @@ Partial Public Class frmMain
                     Thread.Sleep(500)
                 Case 11
                     If TutorialTargetWordSpoken = True Then
-                        TutorialResumeWord = TutorialTargetWord
+                        TutorialStandbyWord = TutorialTargetWord
                         TutorialTargetWord = ""
                         TutorialTargetWordSpoken = False
                         Voice.Speak("Very good.  ")
-                        Voice.Speak("You can say " & TutorialResumeWord & " when you want me to temporarily stop listening for commands.")
+                        Voice.Speak("You can say " & TutorialStandbyWord & " when you want me to temporarily stop listening for commands.")
                         TutorialStep = TutorialStep + 1
                     End If
                 Case 12
@@ -172,7 +168,6 @@ Partial Public Class frmMain
                     Thread.Sleep(500)
                 Case 15
                     If TutorialTargetWordSpoken = True Then
-                        TutorialCloseMenuWord = TutorialTargetWord
                         TutorialTargetWord = ""
                         TutorialTargetWordSpoken = False
                         Me.Activate()
@@ -193,7 +188,6 @@ Partial Public Class frmMain
                     Thread.Sleep(500)
                 Case 17
                     If TutorialTargetWordSpoken = True Then
-                        TutorialOpenNotePad = TutorialTargetWord
                         TutorialTargetWord = ""
                         TutorialTargetWordSpoken = False
                         ' Notepad is started here after the phrase is heard, so the next step
@@ -213,7 +207,6 @@ Partial Public Class frmMain
                     TutorialReturnNow = False
                 Case 19
                     If TutorialTargetWordSpoken = True Then
-                        TutorialCloseNotePad = TutorialTargetWord
                         TutorialTargetWord = ""
                         TutorialTargetWordSpoken = False
                         TutorialReturnNow = True
@@ -227,7 +220,6 @@ Partial Public Class frmMain
                     Thread.Sleep(500)
                 Case 21
                     If TutorialTargetWordSpoken = True Then
-                        TutorialOpenFile = TutorialTargetWord
                         TutorialTargetWord = ""
                         TutorialTargetWordSpoken = False
                         TutorialReturnNow = True
@@ -343,23 +335,23 @@ Partial Public Class frmMain
                         ' container are added to reach form coordinates. For example, TabControl1
                         ' at (10,40), TabEditPage at (4,22) and txtPhrase at (100,8) give
                         ' (114,70).
-                        Tutorialspoint.X = TabControl1.Location.X + TabEditPage.Location.X + txtPhrase.Location.X
-                        Tutorialspoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + txtPhrase.Location.Y
-                        Call SetCursorAt(Tutorialspoint, 10, 10, True)
+                        TutorialPoint.X = TabControl1.Location.X + TabEditPage.Location.X + txtPhrase.Location.X
+                        TutorialPoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + txtPhrase.Location.Y
+                        Call SetCursorAt(TutorialPoint, 10, 10, True)
                         Voice.Speak("These include the phrase.")
                         ' optCTypeK sits inside Frame3, so the frame's offset is added as well.
-                        Tutorialspoint.X = TabControl1.Location.X + TabEditPage.Location.X + optCTypeK.Location.X + Frame3.Location.X
-                        Tutorialspoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + optCTypeK.Location.Y + Frame3.Location.Y
-                        Call SetCursorAt(Tutorialspoint, 10, 10, True)
+                        TutorialPoint.X = TabControl1.Location.X + TabEditPage.Location.X + optCTypeK.Location.X + Frame3.Location.X
+                        TutorialPoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + optCTypeK.Location.Y + Frame3.Location.Y
+                        Call SetCursorAt(TutorialPoint, 10, 10, True)
                         Voice.Speak("The type of command.")
-                        Tutorialspoint.X = TabControl1.Location.X + TabEditPage.Location.X + EventTextField.Location.X + Frame6.Location.X
-                        Tutorialspoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + EventTextField.Location.Y + Frame6.Location.Y
-                        Call SetCursorAt(Tutorialspoint, 10, 10, True)
+                        TutorialPoint.X = TabControl1.Location.X + TabEditPage.Location.X + EventTextField.Location.X + Frame6.Location.X
+                        TutorialPoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + EventTextField.Location.Y + Frame6.Location.Y
+                        Call SetCursorAt(TutorialPoint, 10, 10, True)
                         Voice.Speak("And the Action box.")
 
-                        Tutorialspoint.X = TabControl1.Location.X + TabEditPage.Location.X + txtPhrase.Location.X
-                        Tutorialspoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + txtPhrase.Location.Y
-                        Call SetCursorAt(Tutorialspoint, 10, 10, True)
+                        TutorialPoint.X = TabControl1.Location.X + TabEditPage.Location.X + txtPhrase.Location.X
+                        TutorialPoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + txtPhrase.Location.Y
+                        Call SetCursorAt(TutorialPoint, 10, 10, True)
                         Voice.Speak("The phrase you wish to use for the voice command is entered in the Phrase box.")
                         Voice.Speak("For example, let's create a command to open Microsoft's Word Pad application.")
                         Voice.Speak("In the phrase box, type: open word pad.")
@@ -393,9 +385,9 @@ Partial Public Class frmMain
                     End If
                 Case 4
                     Voice.Speak("Very good.  Because we want to open a computer program with this command, the type should be set to Program")
-                    Tutorialspoint.X = TabControl1.Location.X + TabEditPage.Location.X + optCTypeS.Location.X + Frame3.Location.X
-                    Tutorialspoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + optCTypeS.Location.Y + Frame3.Location.Y
-                    Call SetCursorAt(Tutorialspoint, 5, 10, True)
+                    TutorialPoint.X = TabControl1.Location.X + TabEditPage.Location.X + optCTypeS.Location.X + Frame3.Location.X
+                    TutorialPoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + optCTypeS.Location.Y + Frame3.Location.Y
+                    Call SetCursorAt(TutorialPoint, 5, 10, True)
                     Voice.Speak("Select this option")
                     TutorialLoopCounter = 0
                     TutorialStep = TutorialStep + 1
@@ -414,20 +406,20 @@ Partial Public Class frmMain
                         End If
                     End If
                 Case 6
-                    Tutorialspoint.X = TabControl1.Location.X + TabEditPage.Location.X + optScopeGlobal.Location.X + GroupBox7.Location.X
-                    Tutorialspoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + optScopeGlobal.Location.Y + GroupBox7.Location.Y
-                    Call SetCursorAt(Tutorialspoint, 5, 10, True)
+                    TutorialPoint.X = TabControl1.Location.X + TabEditPage.Location.X + optScopeGlobal.Location.X + GroupBox7.Location.X
+                    TutorialPoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + optScopeGlobal.Location.Y + GroupBox7.Location.Y
+                    Call SetCursorAt(TutorialPoint, 5, 10, True)
                     Voice.Speak("Ok.  The default scope is global.")
                     Voice.Speak("We will leave the Scope set to Global.")
 
-                    Tutorialspoint.X = TabControl1.Location.X + TabEditPage.Location.X + optScopeSpecific.Location.X + GroupBox7.Location.X
-                    Tutorialspoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + optScopeSpecific.Location.Y + GroupBox7.Location.Y
-                    Call SetCursorAt(Tutorialspoint, 5, 10, True)
+                    TutorialPoint.X = TabControl1.Location.X + TabEditPage.Location.X + optScopeSpecific.Location.X + GroupBox7.Location.X
+                    TutorialPoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + optScopeSpecific.Location.Y + GroupBox7.Location.Y
+                    Call SetCursorAt(TutorialPoint, 5, 10, True)
                     Voice.Speak("If you were creating a command to work only in a specific program, then you could select that program in the Scope option.")
 
-                    Tutorialspoint.X = TabControl1.Location.X + TabEditPage.Location.X + EventTextField.Location.X + Frame6.Location.X
-                    Tutorialspoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + EventTextField.Location.Y + Frame6.Location.Y
-                    Call SetCursorAt(Tutorialspoint, 10, 10, True)
+                    TutorialPoint.X = TabControl1.Location.X + TabEditPage.Location.X + EventTextField.Location.X + Frame6.Location.X
+                    TutorialPoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + EventTextField.Location.Y + Frame6.Location.Y
+                    Call SetCursorAt(TutorialPoint, 10, 10, True)
                     ' The cursor is moved onto the Action box before the click is sent, so the
                     ' order of these two calls matters.
                     Call ProcessMouseButton("{MouseLeftClick}")
@@ -453,16 +445,16 @@ Partial Public Class frmMain
                     Voice.Speak("If you are not sure what the full path is to your program, you can right click on the program's icon on your desktop for additional information.")
                     TutorialStep = TutorialStep + 1
                 Case 9
-                    Tutorialspoint.X = TabControl1.Location.X + TabEditPage.Location.X + txtSayThis.Location.X + Frame6.Location.X
-                    Tutorialspoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + txtSayThis.Location.Y + Frame6.Location.Y
-                    Call SetCursorAt(Tutorialspoint, 10, 10, True)
+                    TutorialPoint.X = TabControl1.Location.X + TabEditPage.Location.X + txtSayThis.Location.X + Frame6.Location.X
+                    TutorialPoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + txtSayThis.Location.Y + Frame6.Location.Y
+                    Call SetCursorAt(TutorialPoint, 10, 10, True)
                     Call ProcessMouseButton("{MouseLeftClick}")
                     Voice.Speak("For a more interactive experience, just enter a phrase for me to say when I have opened the program.")
                     TutorialStep = TutorialStep + 1
                 Case 10
-                    Tutorialspoint.X = TabControl1.Location.X + TabEditPage.Location.X + cmdAdd.Location.X
-                    Tutorialspoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + cmdAdd.Location.Y
-                    Call SetCursorAt(Tutorialspoint, 10, 10, True)
+                    TutorialPoint.X = TabControl1.Location.X + TabEditPage.Location.X + cmdAdd.Location.X
+                    TutorialPoint.Y = TabControl1.Location.Y + TabEditPage.Location.Y + cmdAdd.Location.Y
+                    Call SetCursorAt(TutorialPoint, 10, 10, True)
                     Voice.Speak("Then press the Add button to add the command.")
                     TutorialStep = TutorialStep + 1
                 Case 11
@@ -508,26 +500,26 @@ Partial Public Class frmMain
                     Voice.Speak("Adding commands in this way will save you time and effort in having to create them on your own.")
                     Voice.Speak("This part of the tutorial will require a connection to the Internet.  If you need to establish a connection to the Internet, please do so before continuing with the tutorial.  If you need to stop the tutorial, you may close this program.")
                     Voice.Speak("To see how you can Import commands, click on the Menu button at this time.")
-                    Tutorialspoint.X = btnMenu.Location.X
-                    Tutorialspoint.Y = btnMenu.Location.Y
+                    TutorialPoint.X = btnMenu.Location.X
+                    TutorialPoint.Y = btnMenu.Location.Y
 
                     ' The cursor is placed on the menu button four times with different second and
                     ' third arguments, 100 ms apart, ending with the 10, 10 used elsewhere.
-                    Call SetCursorAt(Tutorialspoint, WM_GETTEXT, WM_GETTEXT, True)
+                    Call SetCursorAt(TutorialPoint, 13, 13, True)
                     Thread.Sleep(100)
-                    Tutorialspoint.X = btnMenu.Location.X
-                    Tutorialspoint.Y = btnMenu.Location.Y
+                    TutorialPoint.X = btnMenu.Location.X
+                    TutorialPoint.Y = btnMenu.Location.Y
 
-                    Call SetCursorAt(Tutorialspoint, WM_SETTEXT, WM_SETTEXT, True)
+                    Call SetCursorAt(TutorialPoint, 12, 12, True)
                     Thread.Sleep(100)
-                    Tutorialspoint.X = btnMenu.Location.X
-                    Tutorialspoint.Y = btnMenu.Location.Y
-                    Call SetCursorAt(Tutorialspoint, 11, 11, True)
+                    TutorialPoint.X = btnMenu.Location.X
+                    TutorialPoint.Y = btnMenu.Location.Y
+                    Call SetCursorAt(TutorialPoint, 11, 11, True)
                     Thread.Sleep(100)
-                    Tutorialspoint.X = btnMenu.Location.X
-                    Tutorialspoint.Y = btnMenu.Location.Y
+                    TutorialPoint.X = btnMenu.Location.X
+                    TutorialPoint.Y = btnMenu.Location.Y
 
-                    Call SetCursorAt(Tutorialspoint, 10, 10, True)
+                    Call SetCursorAt(TutorialPoint, 10, 10, True)
                     Thread.Sleep(500)
                     TutorialStep = TutorialStep + 1
                     TutorialReturnNow = False
@@ -553,9 +545,9 @@ Partial Public Class frmMain
                     End If
                 Case 3
                     Voice.Speak("Very good.  Now select the Import Tab.")
-                    Tutorialspoint.X = TabControl1.Location.X + TabImportPage.Location.X
-                    Tutorialspoint.Y = TabControl1.Location.Y + TabImportPage.Location.Y
-                    Call SetCursorAt(Tutorialspoint, 5, 10, True)
+                    TutorialPoint.X = TabControl1.Location.X + TabImportPage.Location.X
+                    TutorialPoint.Y = TabControl1.Location.Y + TabImportPage.Location.Y
+                    Call SetCursorAt(TutorialPoint, 5, 10, True)
                     TutorialLoopCounter = 0
                     TutorialStep = TutorialStep + 1
                     Thread.Sleep(1000)
@@ -582,9 +574,9 @@ Partial Public Class frmMain
                     ' The button's current caption is read aloud, so the prompt matches whatever
                     ' text the button shows.
                     Voice.Speak("Ok.  Now select the " & cmdRetrieveList.Text & " button.")
-                    Tutorialspoint.X = TabControl1.Location.X + TabImportPage.Location.X + cmdRetrieveList.Location.X
-                    Tutorialspoint.Y = TabControl1.Location.Y + TabImportPage.Location.Y + cmdRetrieveList.Location.Y
-                    Call SetCursorAt(Tutorialspoint, 5, 10, True)
+                    TutorialPoint.X = TabControl1.Location.X + TabImportPage.Location.X + cmdRetrieveList.Location.X
+                    TutorialPoint.Y = TabControl1.Location.Y + TabImportPage.Location.Y + cmdRetrieveList.Location.Y
+                    Call SetCursorAt(TutorialPoint, 5, 10, True)
                     TutorialLoopCounter = 0
                     TutorialStep = TutorialStep + 1
                     Thread.Sleep(1000)
@@ -612,9 +604,9 @@ Partial Public Class frmMain
                     End If
 
                 Case 7
-                    Tutorialspoint.X = TabControl1.Location.X + TabImportPage.Location.X + lstImportApps.Location.X
-                    Tutorialspoint.Y = TabControl1.Location.Y + TabImportPage.Location.Y + lstImportApps.Location.Y
-                    Call SetCursorAt(Tutorialspoint, 5, 10, True)
+                    TutorialPoint.X = TabControl1.Location.X + TabImportPage.Location.X + lstImportApps.Location.X
+                    TutorialPoint.Y = TabControl1.Location.Y + TabImportPage.Location.Y + lstImportApps.Location.Y
+                    Call SetCursorAt(TutorialPoint, 5, 10, True)
                     Voice.Speak("Ok.  This is a list of programs for which you can import commands.")
                     TutorialStep = TutorialStep + 1
 
@@ -639,18 +631,18 @@ Partial Public Class frmMain
                         End If
                     End If
                 Case 9
-                    Tutorialspoint.X = TabControl1.Location.X + TabImportPage.Location.X + lstImported.Location.X
-                    Tutorialspoint.Y = TabControl1.Location.Y + TabImportPage.Location.Y + lstImported.Location.Y
-                    Call SetCursorAt(Tutorialspoint, 10, 10, True)
+                    TutorialPoint.X = TabControl1.Location.X + TabImportPage.Location.X + lstImported.Location.X
+                    TutorialPoint.Y = TabControl1.Location.Y + TabImportPage.Location.Y + lstImported.Location.Y
+                    Call SetCursorAt(TutorialPoint, 10, 10, True)
                     ' The two-second pause gives time to look at the list before it is described.
                     Thread.Sleep(2000)
                     Voice.Speak("The commands that can be imported for this program are listed here.")
                     TutorialStep = TutorialStep + 1
 
                 Case 10
-                    Tutorialspoint.X = TabControl1.Location.X + TabImportPage.Location.X + cmdImportCommands.Location.X
-                    Tutorialspoint.Y = TabControl1.Location.Y + TabImportPage.Location.Y + cmdImportCommands.Location.Y
-                    Call SetCursorAt(Tutorialspoint, 10, 10, True)
+                    TutorialPoint.X = TabControl1.Location.X + TabImportPage.Location.X + cmdImportCommands.Location.X
+                    TutorialPoint.Y = TabControl1.Location.Y + TabImportPage.Location.Y + cmdImportCommands.Location.Y
+                    Call SetCursorAt(TutorialPoint, 10, 10, True)
                     Voice.Speak("Then press the Import button to add the commands.")
                     TutorialStep = TutorialStep + 1
                 Case 11

@@ -12,7 +12,7 @@ Public Class frmTutorial
 
         'Add any initialization after the InitializeComponent() call
 
-        tHelpTutorialsURL = frmMain.DefInstance.UpdateTutorialsURL()
+        tHelpTutorialsURL = frmMain.DefInstance.GetTutorialsURL()
 
         ' The link shows the URL itself, the same string the click handler opens.
         Me.lnkTutorials.Text = Me.tHelpTutorialsURL
