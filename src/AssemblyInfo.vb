@@ -8,7 +8,7 @@ Public Class AssemblyInfo
     ' excluding the EXE extension.
     Public ReadOnly Property AsmName() As String
         Get
-            Return myType.Assembly.GetName().Name.ToString()
+            Return myType.Assembly.GetName().Name
         End Get
     End Property
 
@@ -16,7 +16,7 @@ Public Class AssemblyInfo
     ' Get the fully qualified name of the assembly.
     Public ReadOnly Property AsmFQName() As String
         Get
-            Return myType.Assembly.GetName().FullName.ToString()
+            Return myType.Assembly.GetName().FullName
         End Get
     End Property
 

@@ -170,16 +170,16 @@ Public Class Skins
         GetMenuDownImage = MenuDownImage
     End Function
 
-    Public Sub SetMenuDownImage(ByVal tMenuImage As String)
-        MenuDownImage = tMenuImage
+    Public Sub SetMenuDownImage(ByVal tMenuDownImage As String)
+        MenuDownImage = tMenuDownImage
     End Sub
 
     Public Function GetMenuOverImage() As String
         GetMenuOverImage = MenuOverImage
     End Function
 
-    Public Sub SetMenuOverImage(ByVal tMenuImage As String)
-        MenuOverImage = tMenuImage
+    Public Sub SetMenuOverImage(ByVal tMenuOverImage As String)
+        MenuOverImage = tMenuOverImage
     End Sub
 
     Public Sub SetMenuImageOffset(ByVal tX As Integer, ByVal tY As Integer)
@@ -215,8 +215,8 @@ Public Class Skins
         GetExitOverImage = ExitOverImage
     End Function
 
-    Public Sub SetExitOverImage(ByVal tExitImage As String)
-        ExitOverImage = tExitImage
+    Public Sub SetExitOverImage(ByVal tExitOverImage As String)
+        ExitOverImage = tExitOverImage
     End Sub
 
     Public Sub SetExitImageOffset(ByVal tX As Integer, ByVal tY As Integer)

@@ -1,7 +1,7 @@
 Public Class frmPressKey
     Inherits System.Windows.Forms.Form
 
-    Public msgTpye As Integer
+    Public msgType As Integer
 
     ''' <summary>
     ''' The window closes itself as soon as focus leaves it.

@@ -237,16 +237,16 @@ Module kbdHook
     ''' hotkeys to be checked, and a match acts on the main window as a real press would.
     ''' </summary>
     Public Sub TestHook(ByVal Code As Integer, ByVal wParam As Integer, ByVal ScanCode As Integer, ByVal vKey As Integer)
-        Dim strut As KBDLLHOOKSTRUCT = New KBDLLHOOKSTRUCT
-        strut.scanCode = ScanCode
-        strut.vkCode = vKey
-        strut.dwExtraInfo = 0
-        strut.flags = 0
-        strut.time = timeGetTime
+        Dim HookInfo As KBDLLHOOKSTRUCT = New KBDLLHOOKSTRUCT
+        HookInfo.scanCode = ScanCode
+        HookInfo.vkCode = vKey
+        HookInfo.dwExtraInfo = 0
+        HookInfo.flags = 0
+        HookInfo.time = timeGetTime
 
-        Dim x As Integer = KeyboardCallback(Code, wParam, strut)
+        KeyboardCallback(Code, wParam, HookInfo)
 
-        strut.flags = LLKHF_EXTENDED
+        HookInfo.flags = LLKHF_EXTENDED
     End Sub
 
     Public Sub HookKeyboard()
