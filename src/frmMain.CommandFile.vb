@@ -140,7 +140,7 @@ Partial Public Class frmMain
         Dim Wrk As String
         Dim ScopeList() As String
 
-        Dim Language As String
+        Dim Phrase As String
         Try
             'Open up a file for output
             If System.IO.File.Exists(CommandFileName) Then
@@ -229,18 +229,18 @@ Partial Public Class frmMain
                         ' The string of each scope that shares this rule name is attached as an
                         ' XML comment on the RULE line.
                         PrintLine(1, "<RULE ID=" & """" & CommandList.Item(Key).GetID & """" & " NAME=" & """" & CommandList.Item(Key).GetRuleName & """" & " TOPLEVEL=""ACTIVE"">" & Temp)
-                        Language = CommandList.Item(Key).GetPhrase
-                        If Len(Language) > 0 Then
+                        Phrase = CommandList.Item(Key).GetPhrase
+                        If Len(Phrase) > 0 Then
 
-                            If InStr(Language, "?", CompareMethod.Binary) = 0 Then
-                                If InStr(Language, "$", CompareMethod.Binary) = 0 Then
-                                    PrintLine(1, "<P>" & Language & "</P>")
+                            If InStr(Phrase, "?", CompareMethod.Binary) = 0 Then
+                                If InStr(Phrase, "$", CompareMethod.Binary) = 0 Then
+                                    PrintLine(1, "<P>" & Phrase & "</P>")
                                 Else
                                     'special line to allow scrambled word order
                                     Dim SplitWords() As String
                                     Dim ShortPhrase As String
                                     Dim I2 As Integer
-                                    SplitWords = Split(Language, " ")
+                                    SplitWords = Split(Phrase, " ")
                                     ShortPhrase = ""
                                     For I2 = 0 To SplitWords.Length - 1
                                         ShortPhrase = ShortPhrase + IIf(ShortPhrase.Length > 0, " ", "")
@@ -256,18 +256,18 @@ Partial Public Class frmMain
                                 ' either order, with or without words in between. For example,
                                 ' "play ? jazz" yields "play jazz", "jazz play", "play ... jazz"
                                 ' and "jazz ... play".
-                                Dim MPGuy As String
-                                Dim MultiPhrase As String
-                                MPGuy = Trim(Mid(Language, 1, InStr(Language, "?", CompareMethod.Binary) - 1))
-                                MultiPhrase = Mid(Language, InStr(Language, "?", CompareMethod.Binary) + 1, Len(Language))
+                                Dim FirstPart As String
+                                Dim SecondPart As String
+                                FirstPart = Trim(Mid(Phrase, 1, InStr(Phrase, "?", CompareMethod.Binary) - 1))
+                                SecondPart = Mid(Phrase, InStr(Phrase, "?", CompareMethod.Binary) + 1, Len(Phrase))
                                 ' Any further "?" marks after the first are dropped rather than
                                 ' creating more parts.
-                                MultiPhrase = Trim(Replace(MultiPhrase, "?", ""))
+                                SecondPart = Trim(Replace(SecondPart, "?", ""))
                                 PrintLine(1, "<L>")
-                                PrintLine(1, "<P>" & MPGuy & " " & MultiPhrase & "</P>")
-                                PrintLine(1, "<P>" & MultiPhrase & " " & MPGuy & "</P>")
-                                PrintLine(1, "<P>" & MPGuy & " ... " & MultiPhrase & "</P>")
-                                PrintLine(1, "<P>" & MultiPhrase & " ... " & MPGuy & "</P>")
+                                PrintLine(1, "<P>" & FirstPart & " " & SecondPart & "</P>")
+                                PrintLine(1, "<P>" & SecondPart & " " & FirstPart & "</P>")
+                                PrintLine(1, "<P>" & FirstPart & " ... " & SecondPart & "</P>")
+                                PrintLine(1, "<P>" & SecondPart & " ... " & FirstPart & "</P>")
                                 PrintLine(1, "</L>")
                             End If
                         End If
