@@ -83,9 +83,9 @@ Friend NotInheritable Class SpRecoGrammar
                         Case "L" : kind = "L"c
                         Case Else : Throw New XmlException("Unsupported grammar element <" & child.Name & ">.")
                     End Select
-                    Dim sub1 As New Node With {.Kind = kind}
-                    AddChildren(sub1, DirectCast(child, XmlElement))
-                    target.Items.Add(sub1)
+                    Dim childNode As New Node With {.Kind = kind}
+                    AddChildren(childNode, DirectCast(child, XmlElement))
+                    target.Items.Add(childNode)
             End Select
         Next
     End Sub

@@ -38,8 +38,8 @@ typedef int (*WNDENUMPROC)(HWND hwnd, intptr_t lParam);
 typedef struct {
     uint32_t type, pad;
     union {
-        struct { int32_t dx, dy; uint32_t mouseData, dwFlags, time; uintptr_t extra; } mi;
-        struct { uint16_t wVk, wScan; uint32_t dwFlags, time; uintptr_t extra; } ki;
+        struct { int32_t dx, dy; uint32_t mouseData, dwFlags, time; uintptr_t dwExtraInfo; } mi;
+        struct { uint16_t wVk, wScan; uint32_t dwFlags, time; uintptr_t dwExtraInfo; } ki;
     } u;
 } INPUT;
 
