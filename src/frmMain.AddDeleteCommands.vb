@@ -44,7 +44,6 @@ Partial Public Class frmMain
         Dim ic As System.Collections.IDictionaryEnumerator
         Dim FullRuleName As String
         Dim FoundPhrase As String
-        Dim Found As Boolean
         Dim HighestID As Integer
         Dim NewCommandID As Integer
         Dim LowerPhrase As String
@@ -57,7 +56,6 @@ Partial Public Class frmMain
         Dim PlainPhrase As String = Replace(RTrim(LTrim(MyPhrase)), "+", "")
         Dim NewFullRuleName As String = MyScope & "\" & LowerPhrase
         ic = CommandList.GetEnumerator()
-        Found = False
         NewCommandID = 0
         Do While ic.MoveNext()
             Dim CurrentScope As String
@@ -73,7 +71,6 @@ Partial Public Class frmMain
             ' nothing will be added, so the maximum is complete whenever it is used.
             If ic.Value.GetID() > HighestID Then HighestID = ic.Value.GetID()
             If LCase(FoundPhrase) = LCase(PlainPhrase) And FullRuleName <> NewFullRuleName Then
-                Found = True
                 NewCommandID = ic.Value.GetID()
             End If
         Loop
@@ -171,9 +168,7 @@ Partial Public Class frmMain
         Dim CurrentPhrase As String
         Dim FullNameOfMatchedRule As String
         Dim FullNameOfNewRule As String
-        Dim MatchedScope As String
         Dim NewCommandID As Integer
-        Dim Found As Boolean
         Dim HighestID As Integer
         Dim FoundPhrase As String
         ' MyKey drops both "+" and "?", but MyPhrase keeps "?". For example, " Play+ it? " gives
@@ -214,7 +209,6 @@ Partial Public Class frmMain
         ic = CommandList.GetEnumerator()
         CurrentPhrase = Microsoft.VisualBasic.Trim(txtPhrase.Text)
         NewCommandID = 0
-        Found = False
         Do While ic.MoveNext()
             FoundPhrase = Microsoft.VisualBasic.Trim(Replace(ic.Value.GetPhrase(), "+", ""))
             StoredScope = ic.Value.GetScope()
@@ -233,9 +227,7 @@ Partial Public Class frmMain
             ' The same phrase already used in another scope gives its ID to the new command. All
             ' scopes of one phrase share one slot in CommandNames and CommandScope.
             If LCase(FoundPhrase) = LCase(MyPhrase) And FullNameOfMatchedRule <> FullNameOfNewRule Then
-                Found = True
                 NewCommandID = ic.Value.GetID
-                MatchedScope = StoredScope
             End If
         Loop
         ' When no other scope uses the phrase, the new ID is one past the highest existing ID. For
